@@ -1082,11 +1082,11 @@ Module youtubeModule
 
         Dim mydoc As HtmlDocument
         NowData = New returnData
+        NowDataFlv = NowData
         NowDataFlv.name = myurl
         NowDataFlv.url = myurl
-        ' Starting at -1 makes the first match write index 0. ReDim Preserve down to the match
-        ' count cuts off any longer arrays left in NowDataFlv, so the list ends up holding only
-        ' this page's matches. With no match the arrays stay as they were.
+        ' Starting at -1 makes the first match write index 0, so the list holds only this page's
+        ' matches. With no match the arrays stay Nothing.
         Dim rccc As Integer = -1
 
         mydoc = Catchplug.getHtmlDoc(myurl)
