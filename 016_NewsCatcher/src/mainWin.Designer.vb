@@ -78,6 +78,8 @@ Partial Class mainWin
         Me.Controls.Add(Me.rss_lb)
         Me.Controls.Add(Me.base_Pn_01)
         Me.ControlBox = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
+        Me.Location = New System.Drawing.Point(200, 0)
         Me.Text = "NewsCatcher"
         Me.base_Pn_01.ResumeLayout(False)
         Me.ResumeLayout(False)

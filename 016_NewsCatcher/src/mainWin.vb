@@ -6,7 +6,6 @@ Public Class mainWin
     Public mform As Form
 
     Private Sub mainWin_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.TopMost = TopWindows
         RSS_listcount = -1
         RSS_timer.Start()
     End Sub

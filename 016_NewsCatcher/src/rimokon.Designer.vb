@@ -72,12 +72,12 @@ Partial Class rimokon
         'url_tb
         '
         Me.url_tb.Location = New System.Drawing.Point(4, 288)
-        Me.url_tb.Size = New System.Drawing.Size(130, 20)
+        Me.url_tb.Size = New System.Drawing.Size(124, 20)
         '
         'add_bt
         '
-        Me.add_bt.Location = New System.Drawing.Point(138, 287)
-        Me.add_bt.Size = New System.Drawing.Size(46, 22)
+        Me.add_bt.Location = New System.Drawing.Point(130, 286)
+        Me.add_bt.Size = New System.Drawing.Size(54, 24)
         Me.add_bt.Text = "追加"
         '
         'file_bt
@@ -100,6 +100,8 @@ Partial Class rimokon
         Me.Controls.Add(Me.add_bt)
         Me.Controls.Add(Me.file_bt)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
+        Me.Location = New System.Drawing.Point(0, 0)
         Me.Text = "リモコン"
         Me.ResumeLayout(False)
         Me.PerformLayout()

@@ -12,7 +12,7 @@ Public Class rimokon
             Dim bt As New Button
             bt.Text = CStr(i + 1)
             bt.Tag = i
-            bt.Size = New Size(40, 28)
+            bt.Size = New Size(40, 24)
             AddHandler bt.Click, AddressOf ch_bt_Click
             ch_Pn.Controls.Add(bt)
         Next
@@ -20,6 +20,7 @@ Public Class rimokon
             chList.Items.Add(ch.Fname)
         Next
         Me.TopMost = TopWindows
+        mainWin.TopMost = TopWindows
         mainWin.Show()
     End Sub
 
@@ -72,7 +73,7 @@ Public Class rimokon
     ''' <summary>
     ''' Tunes the current slot to the channel chosen in the list.
     ''' </summary>
-    Private Sub chList_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles chList.SelectionChangeCommitted
+    Private Sub chList_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chList.SelectedIndexChanged
         select_Ch(NowcH) = chList.SelectedIndex
         showChannel(chList.SelectedIndex)
     End Sub
@@ -136,7 +137,7 @@ Public Class rimokon
         Flv_pause()
     End Sub
 
-    Private Sub vol_tb_Scroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles vol_tb.Scroll
+    Private Sub vol_tb_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles vol_tb.ValueChanged
         Flv_vol(vol_tb.Value)
     End Sub
 

@@ -26,8 +26,8 @@ Module sheardVars
     Public TopWindows As Boolean = False
 
     Public NowData As returnData
-    ''' <summary>The list shown; Object, as the modules read its arrays late-bound (title()).</summary>
-    Public NowDataFlv As Object
+    ''' <summary>The list shown in the TV window.</summary>
+    Public NowDataFlv As returnData
     Public NowcH As Integer
     Public cHname As String
     Public cHURL As String

@@ -975,7 +975,7 @@ Module youtubeModule
         NowDataFlv = saveFlv
 
         Dim rccc As Integer = 0
-        If NowDataFlv.title() Is Nothing Then
+        If NowDataFlv.title Is Nothing Then
             rccc = 0
         Else
             rccc = NowDataFlv.title.Length
@@ -1051,7 +1051,7 @@ Module youtubeModule
         NowDataFlv = saveFlv
 
         Dim rccc As Integer = 0
-        If NowDataFlv.title() Is Nothing Then
+        If NowDataFlv.title Is Nothing Then
             rccc = 0
         Else
             rccc = NowDataFlv.title.Length
