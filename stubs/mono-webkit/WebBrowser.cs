@@ -32,6 +32,8 @@ namespace Mono.WebKit
 
         public void Go(string url)
         {
+            // As a browser does, an empty address opens a blank page.
+            if (string.IsNullOrEmpty(url)) url = "about:blank";
             // A javascript: address is committed but not run, so the page stays as it is.
             if (url.StartsWith("javascript:", StringComparison.OrdinalIgnoreCase))
             {
@@ -50,6 +52,11 @@ namespace Mono.WebKit
             LoadStarted?.Invoke(this, started);
             if (started.Cancel) return;
             doc = new Document(this, url, html);
+            Finish(url);
+        }
+
+        void Finish(string url)
+        {
             LoadCommited?.Invoke(this, new LoadCommitedEventArgs(url));
             LoadFinished?.Invoke(this, new LoadFinishedEventArgs(url));
         }
@@ -94,8 +101,14 @@ namespace Mono.WebKit
         public void Go(int index) => throw NS();
         public void Go(int index, bool relative) => throw NS();
         public void Home() => throw NS();
-        public void Reload() => throw NS();
-        public void Reload(ReloadOption option) => throw NS();
+        // WinForms reloads when a modal dialog disables the window. Nothing is drawn or run here, so
+        // the page stays as it is; its load completes again.
+        public void Reload() => Reload(ReloadOption.None);
+        public void Reload(ReloadOption option)
+        {
+            LoadStarted?.Invoke(this, new LoadStartedEventArgs(doc.Url, ""));
+            Finish(doc.Url);
+        }
         public bool CanGoBack => false;
         public bool CanGoForward => false;
         public int HistoryCount => 0;
