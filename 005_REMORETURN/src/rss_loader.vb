@@ -55,7 +55,7 @@ Public Class RSS_url
                             End Select
                         Next
                     End If
-                    mychildren = myXmlNode.NextSibling
+                    mychildren = mychildren.NextSibling
                 End While
 
             End If

@@ -64,7 +64,7 @@ Public Class SheradCmd
         Dim lFirst As Integer
         Dim lSecond As Integer
         lFirst = str.IndexOf(strFirst)
-        lSecond = str.IndexOf(strSecond, lFirst + 1)   'strFirst後の end の位置を入手
+        If lFirst > -1 Then lSecond = str.IndexOf(strSecond, lFirst + strFirst.Length)   'strFirst後の end の位置を入手
         If (lFirst > -1 And lSecond > lFirst) Then
             str = str.Substring(lFirst + strFirst.Length, lSecond - lFirst - strFirst.Length)
         Else

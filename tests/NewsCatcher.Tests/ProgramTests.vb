@@ -273,6 +273,7 @@ Public Class ProgramTests
                        Assert.Equal("http://peevee.tv/userdir/77", Linkseach.reLoad_Flv("http://peevee.tv/viewvideo.jspx?Movie=77"))
                        Assert.Equal("http://soapbox.msn.com/StreamingUrl.aspx?vid=37CC&t=.flv", Linkseach.reLoad_Flv("http://soapbox.msn.com/video.aspx?vid=37CC,23"))
                        Assert.Equal("http://video.google.com/videofile/.flv?docid=12&itag=5", Linkseach.reLoad_Flv("http://video.google.com/videoplay?docid=12"))
+                       Assert.Equal("http://www.youtube.com/get_video?video_id=abc2&t=tok2", Linkseach.reLoad_Flv("http://www.youtube.com/watch?v=abc2"))
                        Assert.Equal("", Linkseach.reLoad_Flv("http://www.example.test/x.html"))
                        Assert.Equal("接続できません", TV.url_bt.Text)
                    End Sub)
@@ -281,7 +282,7 @@ Public Class ProgramTests
     <Fact>
     Public Sub N8_TvWindowShowsTheFeedsItemsInTurnSkippingBrokenFeeds()
         Run(Setup, Sub()
-                       RSS_list = {"http://www.example.test/missing.xml", "http://www.example.test/feed.xml"}
+                       RSS_list = {"http://www.example.test/missing.xml", "http://www.rss-provider.example/rss/index.xml"}
                        RSS_listcount = -1
                        TV.rss_lb.Text = ""
                        TV.RSS_timer.Interval = 20

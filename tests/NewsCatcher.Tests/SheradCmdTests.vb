@@ -33,6 +33,7 @@ Public Class SheradCmdTests
     <Fact>
     Public Sub C3_SepSeringGivesTheTextBetweenOrAfterTheMarkers()
         Assert.Equal("b", cmd.SepSering("a[b]c", "[", "]"))
+        Assert.Equal("b", cmd.SepSering("a[x]b]c", "[x]", "]"))
         Assert.Equal("", cmd.SepSering("a[b", "[", "]"))
         Assert.Equal("", cmd.SepSering("ab]c", "[", "]"))
         Assert.Equal("cd", cmd.SepSering_end("ab:cd", ":"))
