@@ -84,7 +84,9 @@ namespace Mono.WebKit
         public void Render(string html) => Show("about:blank", html);
         public void Render(string html, string uri, string contentType) => Show(uri, html);
         public void Render(byte[] data) => Show("about:blank", Encoding.UTF8.GetString(data));
-        public void Shutdown() { }
+        // Disposing the WebBrowser shuts the engine down, and as a real engine does, it frees its page:
+        // a document obtained before then has nothing left in it.
+        public void Shutdown() => doc?.node.RemoveAll();
         public void Activate() { }
         public void Deactivate() { }
         public void Resize(int width, int height) { }

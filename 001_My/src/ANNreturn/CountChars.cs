@@ -60,9 +60,6 @@ namespace ANNreturn
                         web.DocumentText = strhtml;
                         cmd.web_ready(web);
                         System.Windows.Forms.HtmlDocument hdoc2 = web.Document;
-                        // The document is read before the browser is disposed; hdoc2 is used after
-                        // this point.
-                        web.Dispose();
 
                         for (ii = 0; ii <= hdoc2.Links.Count - 1; ii++)
                         {
@@ -112,6 +109,8 @@ namespace ANNreturn
                             }
 
                         }
+                        // hdoc2 belongs to the browser, which is disposed once its links are read.
+                        web.Dispose();
                     }
 
                 }
