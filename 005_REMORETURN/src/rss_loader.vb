@@ -19,8 +19,8 @@ Public Class RSS_url
    
     Public out_text As String
 
-    Public sub_text() As String
-    Public sub_title() As String
+    Public sub_text() As String = New String() {}
+    Public sub_title() As String = New String() {}
     Public sub_link() As String
 
     Public media_Url() As String
@@ -85,9 +85,11 @@ Public Class RSS_url
                     ReDim Preserve sub_text(max)
                     ReDim Preserve media_Url(max)
                     ReDim Preserve media_type(max)
-                    ' load only ever sets the media fields to empty strings.
+                    ' load only ever sets the media fields to empty strings; an item with no
+                    ' description keeps an empty text.
                     media_Url(max) = ""
                     media_type(max) = ""
+                    sub_text(max) = ""
                     For i = 0 To myXmlNode.ChildNodes.Count - 1
                         Select Case myXmlNode.ChildNodes(i).Name
                             Case "title"
@@ -111,7 +113,7 @@ Public Class RSS_url
                 max = Me.maxcount - 1
             End If
 
-            For j = 0 To sub_text.Length - 1
+            For j = 0 To Math.Min(max, sub_text.Length - 1)
                 ' The title line is left out when the description's first line, split on CR,
                 ' equals the title. Title "A" with description "A" CR LF "body" adds "A" CR LF
                 ' "body" CR LF; otherwise the title and a CRLF come first.
@@ -164,6 +166,7 @@ Module app_rss
             Return xn
 
         Catch ex As Exception
+            Console.WriteLine(myurl & ": " & ex.Message)
             Dim xn As XmlNode = docXML.DocumentElement
             Return xn
         End Try
@@ -186,14 +189,15 @@ Module app_rss
     End Sub
 
     Public Function str_htmldecode(ByVal str As String) As String
-        ' Only these four named entities are decoded; numeric references stay as they are.
-        str = str.Replace("&amp;", "&")
+        ' Only these four named entities are decoded; numeric references stay as they are. "&amp;"
+        ' goes last, so "&amp;lt;" gives "&lt;".
         '"を文字参照
         str = str.Replace("&quot;", """")
         '<を文字参照
         str = str.Replace("&lt;", "<")
         '>を文字参照
         str = str.Replace("&gt;", ">")
+        str = str.Replace("&amp;", "&")
         Return str
     End Function
 

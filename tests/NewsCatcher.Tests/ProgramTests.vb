@@ -288,12 +288,12 @@ Public Class ProgramTests
                        TV.RSS_timer.Interval = 20
                        Dim shown As New List(Of String)
                        Dim until As Date = Now.AddSeconds(20)
-                       Do While shown.Count < 3 AndAlso Now < until
+                       Do While shown.Count < 4 AndAlso Now < until
                            Application.DoEvents()
                            If shown.LastOrDefault() <> TV.rss_lb.Text AndAlso TV.rss_lb.Text <> "" Then shown.Add(TV.rss_lb.Text)
                        Loop
                        TV.RSS_timer.Interval = RSS_timer_int_time
-                       Assert.Equal({"一つ目　本文1", "二つ目　本文2", "一つ目　本文1"}, shown)
+                       Assert.Equal({"一つ目　本文1", "二つ目　本文2", "三つ目　", "一つ目　本文1"}, shown)
                    End Sub)
     End Sub
 End Class

@@ -40,6 +40,13 @@ Public Class VbPluginTests
             Check(New REMORETURN.CountChars(), "通勤ツール", temp,
                   "動画|http://www.example.test/a.mp4|http://www.example.test/a.mp4|QT",
                   "音声|http://www.example.test/b.mp3|http://www.example.test/b.mp3|mp3")
+            ' A feed with no items, and one that can't be read, give the tool's channel with no entries.
+            For Each feed As String In {"<rss><channel><title>t</title></channel></rss>", "<rss>"}
+                File.WriteAllText(Path.Combine(temp, "indexmedia.xml"), feed)
+                Dim data As returnData = New REMORETURN.CountChars().GetData
+                Assert.Equal("通勤ツール", data.name)
+                Assert.Null(data.title)
+            Next
         Finally
             Directory.SetCurrentDirectory(before)
         End Try
