@@ -54,7 +54,7 @@ Module QTModule1
         Dim html7 As String = "<OBJECT id='Divx'"
         html7 += "  name='Divx' width='" & w & "' height='" & h & "' classid='clsid:67DABFBF-D0AB-41fa-9C46-CC0F21721616' codebase='http://go.divx.com/plugin/DivXBrowserPlugin.cab'><param name='src' value='"
 
-        Dim H31 As String = "'><param name='mode' value='null'><param name='bannerEnabled' value='false'><param name='statusCallback' value='myStatusCallback'><param name='timeCallback' value='myTimeCallback'><param name='custommode value='Stage6'><param name='minVersion' value='1.0.0' /></OBJECT>"
+        Dim H31 As String = "'><param name='mode' value='null'><param name='bannerEnabled' value='false'><param name='statusCallback' value='myStatusCallback'><param name='timeCallback' value='myTimeCallback'><param name='custommode' value='Stage6'><param name='minVersion' value='1.0.0' /></OBJECT>"
 
         Dim H32 As String = "'></OBJECT>"
         Dim html4 As Object = html7 & System.Net.WebUtility.HtmlEncode(url) & H31

@@ -73,7 +73,7 @@ Module youtubeModule
         mainWin.mform.FormBorderStyle = Windows.Forms.FormBorderStyle.None
         mainWin.mform.Height = 33
         mainWin.mform.Width = 400
-        mainWin.Name = "読み込み中"
+        mainWin.mform.Text = "読み込み中"
         mainWin.mform.Opacity = 0.8
         msgLabel.BackColor = Color.Black
         msgLabel.ForeColor = Color.Cyan
@@ -214,7 +214,7 @@ Module youtubeModule
                 Return mydataCh
             End If
             Dim nameStr As String = Catchplug.SepSering(html, "<title>", "</title>")
-            If winSetum = "" Then
+            If nameStr = "" Then
                 Return mydataCh
             End If
             mydataCh.myName = nameStr
@@ -426,8 +426,8 @@ Module youtubeModule
 
         End If
 
-        ' Only a URL that starts with the watch prefix is cut at the first '&'. So watch?v=abc&x=1
-        ' becomes watch?v=abc.
+        ' A URL that starts with the watch prefix is cut at the first '&', so watch?v=abc&x=1
+        ' becomes watch?v=abc; a wrapped one is cut after "url=" in the same way.
         If myUrl.IndexOf("http://www.youtube.com/watch?v") = 0 Then
             If myUrl.IndexOf("&") > -1 Then
                 myUrl = myUrl.Substring(0, myUrl.IndexOf("&"))
@@ -446,7 +446,7 @@ Module youtubeModule
         ElseIf myUrl.IndexOf("http://www.youtube.com/watch?v") > 0 Then
             youtubeUrl = Catchplug.SepSering(myUrl, "url=", "&")
             If youtubeUrl = "" Then youtubeUrl = myUrl
-            youtubeUrl = Catchplug.SepSering_end(myUrl, "url=")
+            If youtubeUrl = myUrl Then youtubeUrl = Catchplug.SepSering_end(myUrl, "url=")
             If youtubeUrl = "" Then youtubeUrl = myUrl
             YouId = 1
             Dim addYoutube As nameAndUrl = Linkseach.YoutubeKeyGetcmd(youtubeUrl)
@@ -930,7 +930,7 @@ Module youtubeModule
     Private Function CheckResponseUrl(ByVal myurl As String) As String
 
         Dim mryReq As HttpWebRequest = DirectCast(WebRequest.Create(myurl), HttpWebRequest)
-        mryReq.Headers.Add("User-Agent", "Mozilla/4.0 (compatible; MSIE 6.0; Windows XP)")
+        mryReq.UserAgent = "Mozilla/4.0 (compatible; MSIE 6.0; Windows XP)"
 
 
         Dim resp As HttpWebResponse = Nothing
@@ -1165,9 +1165,10 @@ Module youtubeModule
         req.Credentials = CredentialCache.DefaultCredentials
         ' The 5000 ms timeout covers the request itself. On any failure the function returns "".
         req.Timeout = 5000
+        Dim wpkey As HttpWebResponse = Nothing
         Try
 
-            Dim wpkey As HttpWebResponse = DirectCast(req.GetResponse, HttpWebResponse)
+            wpkey = DirectCast(req.GetResponse, HttpWebResponse)
 
             Console.WriteLine(wpkey.StatusDescription & "1回目")
 
@@ -1185,6 +1186,8 @@ Module youtubeModule
             Console.WriteLine("ツナガラナイ")
             Return ""
 
+        Finally
+            If wpkey IsNot Nothing Then wpkey.Close()
         End Try
 
     End Function

@@ -130,8 +130,8 @@ Partial Class MyApplication
     End Sub
 
     Public Sub saveData()
-        ' Overwrites the whole file. select_Ch, RSS_list and each nchs entry they point to must be
-        ' set, or Length or Fname throws before the file is complete.
+        ' Overwrites the whole file. select_Ch and each nchs entry it points to must be set, or
+        ' Length or Fname throws before the file is complete; with no RSS_list no RSS line is written.
         Dim sw As New System.IO.StreamWriter(sheardVars.myCurrentDirectory & "\newschacher.ini", False, System.Text.Encoding.Default)
         sw.WriteLine("updateday=" & Now)
         sw.WriteLine("version=" & sheardVars.version)
@@ -141,10 +141,12 @@ Partial Class MyApplication
             sw.WriteLine(i & "=" & sheardVars.nchs(sheardVars.select_Ch(i)).Fname)
             Console.WriteLine("ch" & (i + 1) & ":" & sheardVars.nchs(sheardVars.select_Ch(i)).Fname)
         Next
-        For j = 0 To sheardVars.RSS_list.Length - 1
-            sw.WriteLine("RSS=" & sheardVars.RSS_list(j))
-            Console.WriteLine("RSS=" & sheardVars.RSS_list(j))
-        Next
+        If sheardVars.RSS_list IsNot Nothing Then
+            For j = 0 To sheardVars.RSS_list.Length - 1
+                sw.WriteLine("RSS=" & sheardVars.RSS_list(j))
+                Console.WriteLine("RSS=" & sheardVars.RSS_list(j))
+            Next
+        End If
         If sheardVars.saveFlv IsNot Nothing AndAlso sheardVars.saveFlv.title IsNot Nothing Then
             With sheardVars.saveFlv
                 For k = 0 To sheardVars.saveFlv.title.Length - 1
