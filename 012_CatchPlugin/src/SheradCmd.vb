@@ -23,11 +23,12 @@ Public Class SheradCmd
         webReq.Credentials = System.Net.CredentialCache.DefaultCredentials
         webReq.Timeout = 8000
         ' Any failure, including a timeout or unknown encoding name, returns an empty string.
+        Dim webRes As System.Net.HttpWebResponse = Nothing
         Try
             If mojicode = "Shift_JIS" Then
                 mojicode = "SHIFT_JIS"
             End If
-            Dim webRes As System.Net.HttpWebResponse = _
+            webRes = _
                 DirectCast(webReq.GetResponse(), System.Net.HttpWebResponse)
             Console.WriteLine(webRes.StatusDescription + "1回目")
             Dim resStream As System.IO.Stream = webRes.GetResponseStream()
@@ -42,6 +43,8 @@ Public Class SheradCmd
         Catch ex As Exception
             Console.WriteLine("ツナガラナイ")
             Return ""
+        Finally
+            If webRes IsNot Nothing Then webRes.Close()
         End Try
     End Function
 
