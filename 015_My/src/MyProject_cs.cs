@@ -201,6 +201,8 @@ namespace FenteNor
                                 break;
                             }
                         }
+                        // An article with no such stream link is left out.
+                        if (url.IndexOf("l.asx") == -1) continue;
 
                         System.Console.WriteLine(url + "------" + title);
                         data.title = (string[])Microsoft.VisualBasic.CompilerServices.Utils.CopyArray((System.Array)data.title, new string[count + 1]);
