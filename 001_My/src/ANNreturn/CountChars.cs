@@ -1,6 +1,5 @@
 using System;
 using System.IO;
-using Microsoft.VisualBasic.CompilerServices;
 using CatchPlugin;
 
 namespace ANNreturn
@@ -65,42 +64,42 @@ namespace ANNreturn
                         {
                             if (hdoc2.Links[ii].OuterHtml.ToString().IndexOf("javascript") > -1)
                             {
-                                string strs, s, st, re;
+                                string clipPage, linkHtml, clipUrl, clipHtml;
                                 int hajime;
                                 int owari;
 
-                                s = hdoc2.Links[ii].OuterHtml.ToString();
+                                linkHtml = hdoc2.Links[ii].OuterHtml.ToString();
                                 // The clip page name is the first single-quoted argument in the
                                 // link's script; links without a quoted pair are skipped.
-                                hajime = s.IndexOf("'");
-                                owari = s.IndexOf("'", hajime + 1);
+                                hajime = linkHtml.IndexOf("'");
+                                owari = linkHtml.IndexOf("'", hajime + 1);
                                 if (hajime > -1 & owari > hajime)
                                 {
-                                    strs = strpath + s.Substring(hajime + 1, owari - hajime - 1);
+                                    clipPage = strpath + linkHtml.Substring(hajime + 1, owari - hajime - 1);
 
-                                    if (strs.IndexOf("_mh.html") > -1)
+                                    if (clipPage.IndexOf("_mh.html") > -1)
                                     {
-                                        re = cmd.load_text(strs, "SHIFT_JIS");
-                                        st = cmd.SepSering(re, "PARAM name=\"URL\" value=\"", "\">");
-                                        string anome = cmd.SepSering(re, "<TITLE>", "</TITLE>");
-                                        if (!string.IsNullOrEmpty(st))
+                                        clipHtml = cmd.load_text(clipPage, "SHIFT_JIS");
+                                        clipUrl = cmd.SepSering(clipHtml, "PARAM name=\"URL\" value=\"", "\">");
+                                        string clipTitle = cmd.SepSering(clipHtml, "<TITLE>", "</TITLE>");
+                                        if (!string.IsNullOrEmpty(clipUrl))
                                         {
                                             // Every array grows by one together, so index c is the
                                             // same clip in all five; with no clips found they stay
                                             // as returnData created them.
-                                            returnData.title = (string[])Utils.CopyArray(returnData.title, new string[c + 1]);
-                                            returnData.urlDete = (string[])Utils.CopyArray(returnData.urlDete, new string[c + 1]);
-                                            returnData.urlUrl = (string[])Utils.CopyArray(returnData.urlUrl, new string[c + 1]);
-                                            returnData.urlUrl2 = (string[])Utils.CopyArray(returnData.urlUrl2, new string[c + 1]);
-                                            returnData.urlType = (string[])Utils.CopyArray(returnData.urlType, new string[c + 1]);
-                                            Console.WriteLine(anome);
-                                            Console.WriteLine(st);
-                                            returnData.title[c] = anome;
+                                            Array.Resize(ref returnData.title, c + 1);
+                                            Array.Resize(ref returnData.urlDete, c + 1);
+                                            Array.Resize(ref returnData.urlUrl, c + 1);
+                                            Array.Resize(ref returnData.urlUrl2, c + 1);
+                                            Array.Resize(ref returnData.urlType, c + 1);
+                                            Console.WriteLine(clipTitle);
+                                            Console.WriteLine(clipUrl);
+                                            returnData.title[c] = clipTitle;
                                             returnData.urlDete[c] = "";
-                                            returnData.urlUrl[c] = st;
+                                            returnData.urlUrl[c] = clipUrl;
                                             // The low-quality address assumes the same file name
                                             // with "_ml" in place of "_mh".
-                                            returnData.urlUrl2[c] = st.Replace("_mh", "_ml");
+                                            returnData.urlUrl2[c] = clipUrl.Replace("_mh", "_ml");
                                             returnData.urlType[c] = "wmv";
                                             c++;
                                         }
