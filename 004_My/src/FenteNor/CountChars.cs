@@ -47,37 +47,37 @@ namespace FenteNor
                     //InnerTextが無しならば
                     if (doc.Links[i].InnerText == null && doc.Links[i].GetAttribute("HREF").ToString().IndexOf("/news/") > -1)
                     {
-                        string date;
+                        string link;
 
-                        string url;
+                        string title;
                         HtmlDocument docurl;
-                        date = doc.Links[i].GetAttribute("HREF").ToString();
+                        link = doc.Links[i].GetAttribute("HREF").ToString();
                         // The item page must be fetched with the original href, before it is
                         // rewritten into the playlist address.
-                        docurl = getWeb.getHtmlDoc(date);
+                        docurl = getWeb.getHtmlDoc(link);
 
                         // The playlist address comes from the item link by two text swaps, e.g.
                         // ".../tokyomxnews/news/x.html" becomes ".../meta/x_high.asx"; a link
                         // without these parts passes through unchanged.
-                        date = date.Replace("tokyomxnews/news", "meta");
+                        link = link.Replace("tokyomxnews/news", "meta");
 
 
-                        date = date.Replace(".html", "_high.asx");
-                        url = docurl.Body.InnerText;
-                        Console.WriteLine(date + "------" + url);
-                        // Each match grows all five arrays by one slot with CopyArray, which keeps
-                        // earlier entries, so index returncnt always lines up across title,
+                        link = link.Replace(".html", "_high.asx");
+                        title = docurl.Body.InnerText;
+                        Console.WriteLine(link + "------" + title);
+                        // Each match grows all five arrays by one slot with Array.Resize, which
+                        // keeps earlier entries, so index returncnt always lines up across title,
                         // urlDete, urlUrl, urlUrl2 and urlType; if nothing matches they stay as
                         // returnData left them.
-                        retdata.title = (string[])Microsoft.VisualBasic.CompilerServices.Utils.CopyArray(retdata.title, new string[(returncnt + 1)]);
-                        retdata.urlDete = (string[])Microsoft.VisualBasic.CompilerServices.Utils.CopyArray(retdata.urlDete, new string[(returncnt + 1)]);
-                        retdata.urlUrl = (string[])Microsoft.VisualBasic.CompilerServices.Utils.CopyArray(retdata.urlUrl, new string[(returncnt + 1)]);
-                        retdata.urlUrl2 = (string[])Microsoft.VisualBasic.CompilerServices.Utils.CopyArray(retdata.urlUrl2, new string[(returncnt + 1)]);
-                        retdata.urlType = (string[])Microsoft.VisualBasic.CompilerServices.Utils.CopyArray(retdata.urlType, new string[(returncnt + 1)]);
-                        retdata.title[returncnt] = url;
+                        Array.Resize(ref retdata.title, returncnt + 1);
+                        Array.Resize(ref retdata.urlDete, returncnt + 1);
+                        Array.Resize(ref retdata.urlUrl, returncnt + 1);
+                        Array.Resize(ref retdata.urlUrl2, returncnt + 1);
+                        Array.Resize(ref retdata.urlType, returncnt + 1);
+                        retdata.title[returncnt] = title;
                         retdata.urlDete[returncnt] = "";
-                        retdata.urlUrl[returncnt] = date;
-                        retdata.urlUrl2[returncnt] = date;
+                        retdata.urlUrl[returncnt] = link;
+                        retdata.urlUrl2[returncnt] = link;
                         retdata.urlType[returncnt] = "asx";
                         returncnt = returncnt + 1;
                     }
