@@ -30,9 +30,9 @@ namespace FenteNor
                 Res.url = URL;
                 doc = Sc.getHtmlDoc(URL);
 
-                string aa;
-                string bb;
-                string cc;
+                string asxUrl;
+                string title;
+                string href;
 
 
                 j = 0;
@@ -42,31 +42,31 @@ namespace FenteNor
                     if (doc.Links[i].InnerText == null &&
                         doc.Links[i].GetAttribute("HREF").ToString().IndexOf("streamingWM") > -1)
                     {
-                        cc = doc.Links[i].GetAttribute("HREF").ToString();
+                        href = doc.Links[i].GetAttribute("HREF").ToString();
                         // The new name is built from the second-to-last path segment (the link's
                         // folder name). For ".../news/streamingWM/123/play.html" the file name
                         // "play.html" becomes "../../wmMoviePlugin.asx?idno=123".
-                        aa = cc.Replace(Path.GetFileName(cc), "../../wmMoviePlugin.asx?idno=" + cc.Split('/')[cc.Split('/').Length - 2]);
+                        asxUrl = href.Replace(Path.GetFileName(href), "../../wmMoviePlugin.asx?idno=" + href.Split('/')[href.Split('/').Length - 2]);
                         // The title is read from the seventh ancestor of the link, so this depends
                         // on the page's nesting staying the same; with fewer ancestors this
                         // throws.
-                        bb = doc.Links[i].Parent.Parent.Parent.Parent.Parent.Parent.Parent.OuterText;
+                        title = doc.Links[i].Parent.Parent.Parent.Parent.Parent.Parent.Parent.OuterText;
                         // Only the first line of the ancestor's text is kept as the title.
-                        bb = bb.Split('\r')[0];
-                        Console.WriteLine(aa + "------" + bb);
+                        title = title.Split('\r')[0];
+                        Console.WriteLine(asxUrl + "------" + title);
                         // The arrays grow by one per match, so each holds exactly j entries; a
                         // page with no matches leaves them at their initial values.
-                        Res.title = ResizePreserve(Res.title, j + 1);
-                        Res.urlDete = ResizePreserve(Res.urlDete, j + 1);
-                        Res.urlUrl = ResizePreserve(Res.urlUrl, j + 1);
-                        Res.urlUrl2 = ResizePreserve(Res.urlUrl2, j + 1);
-                        Res.urlType = ResizePreserve(Res.urlType, j + 1);
+                        Array.Resize(ref Res.title, j + 1);
+                        Array.Resize(ref Res.urlDete, j + 1);
+                        Array.Resize(ref Res.urlUrl, j + 1);
+                        Array.Resize(ref Res.urlUrl2, j + 1);
+                        Array.Resize(ref Res.urlType, j + 1);
                         // データの格納
 
-                        Res.title[j] = bb;
+                        Res.title[j] = title;
                         Res.urlDete[j] = "";
-                        Res.urlUrl[j] = aa;
-                        Res.urlUrl2[j] = aa;
+                        Res.urlUrl[j] = asxUrl;
+                        Res.urlUrl2[j] = asxUrl;
                         Res.urlType[j] = "asx";
                         j = j + 1;
 
@@ -76,13 +76,6 @@ namespace FenteNor
                 return Res;
 
             }
-        }
-
-        private static string[] ResizePreserve(string[] array, int length)
-        {
-            // Array.Resize creates the array when it is null, so the first match also works.
-            Array.Resize(ref array, length);
-            return array;
         }
     }
 }
