@@ -17,16 +17,16 @@ namespace FenteNor
             get
             {
                 int i, j, n;
-                CatchPlugin.SheradCmd myPublic1 = new CatchPlugin.SheradCmd();
-                CatchPlugin.returnData A = new CatchPlugin.returnData();
+                CatchPlugin.SheradCmd cmd = new CatchPlugin.SheradCmd();
+                CatchPlugin.returnData data = new CatchPlugin.returnData();
                 string url1 = "http://news.rkb.ne.jp/rkb_news/";
-                A.name = "RKB(RKB毎日放送)";
-                A.url = url1;  //検査するページ
+                data.name = "RKB(RKB毎日放送)";
+                data.url = url1;  //検査するページ
                 System.Windows.Forms.HtmlDocument mydoc1;
                 string urlstrown;
 
 
-                mydoc1 = myPublic1.getHtmlDoc(url1);
+                mydoc1 = cmd.getHtmlDoc(url1);
                 n = 0;
                 int myIchiran_end = mydoc1.Links.Count - 1;   //HTMLデーターの回数
                 for (i = 0; i <= myIchiran_end; i++)
@@ -42,7 +42,7 @@ namespace FenteNor
                         // article page.
                         if (strtitle1.Length > 3)
                         {
-                            System.Windows.Forms.HtmlDocument mydoc2 = myPublic1.getHtmlDoc(urlstrown);
+                            System.Windows.Forms.HtmlDocument mydoc2 = cmd.getHtmlDoc(urlstrown);
                             int myIchiran_end2 = mydoc2.Links.Count - 1;   //HTMLデーターの回数
                             for (j = 0; j <= myIchiran_end2; j++)
                             {
@@ -54,16 +54,16 @@ namespace FenteNor
                                     Console.WriteLine(urlstrown + "------"+ strtitle1);
                                     // All five arrays grow together by one, keeping the same index
                                     // n pointing at one link's title, date, addresses and type.
-                                    Array.Resize(ref A.title, n + 1);
-                                    Array.Resize(ref A.urlDete, n + 1);
-                                    Array.Resize(ref A.urlUrl, n + 1);
-                                    Array.Resize(ref A.urlUrl2, n + 1);
-                                    Array.Resize(ref A.urlType, n + 1);
-                                    A.title[n] = strtitle1;   //Link先の文字列　ページ名とか＊必須
-                                    A.urlDete[n] = "";    //ページ更新日時　　＊任意
-                                    A.urlUrl[n] = urlstrown;  //Linkアドレス＊必須
-                                    A.urlUrl2[n] = urlstrown;  //Linkアドレス＊必須
-                                    A.urlType[n] = "asx";
+                                    Array.Resize(ref data.title, n + 1);
+                                    Array.Resize(ref data.urlDete, n + 1);
+                                    Array.Resize(ref data.urlUrl, n + 1);
+                                    Array.Resize(ref data.urlUrl2, n + 1);
+                                    Array.Resize(ref data.urlType, n + 1);
+                                    data.title[n] = strtitle1;   //Link先の文字列　ページ名とか＊必須
+                                    data.urlDete[n] = "";    //ページ更新日時　　＊任意
+                                    data.urlUrl[n] = urlstrown;  //Linkアドレス＊必須
+                                    data.urlUrl2[n] = urlstrown;  //Linkアドレス＊必須
+                                    data.urlType[n] = "asx";
                                     n = n + 1;
                                     // Only the first .asx link on each article page is taken, so
                                     // one article gives at most one entry.
@@ -82,7 +82,7 @@ namespace FenteNor
                         }
                     }
                 }
-                return A;
+                return data;
             }
         }
     }
