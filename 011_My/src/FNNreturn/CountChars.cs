@@ -1,6 +1,5 @@
 using CatchPlugin;
 using System;
-using Microsoft.VisualBasic.CompilerServices;
 
 namespace FNNreturn
 {
@@ -40,9 +39,9 @@ namespace FNNreturn
 
                 for (i = 0; i <= htmlDoc.Links.Count - 1; i++)
                 {
-                    // CompareString with false is a case-sensitive, exact match on the link text.
+                    // The link text must be exactly "high", case included.
                     if (htmlDoc.Links[i].InnerText != null
-                                    && Operators.CompareString(htmlDoc.Links[i].InnerText.ToString(), @"high", false) == 0
+                                    && htmlDoc.Links[i].InnerText.ToString() == @"high"
                                     && htmlDoc.Links[i].OuterHtml.ToString().IndexOf("_300.asx") > -1
                                 )
                     {
