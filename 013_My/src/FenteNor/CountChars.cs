@@ -26,16 +26,16 @@ namespace FenteNor
 
                 string strpath;
                 HtmlDocument doc;
-                int Start;
-                int cnt;
+                int count;
+                int maxCount;
 
                 strpath = "http://www.i-nagano.com/nbs-news/";
                 rd.name = "NBS(長野放送)";
                 rd.url = strpath;
 
                 doc = sc.getHtmlDoc(strpath);
-                Start = 0;
-                cnt = 8;
+                count = 0;
+                maxCount = 8;
 
                 // ニュース記事を取得する
                 for (i = 0; i <= doc.Links.Count - 1; i++)
@@ -57,21 +57,21 @@ namespace FenteNor
                         Console.WriteLine(pgurl + "------" + pgname);
 
                         // ニュースの内容を設定する
-                        rd.title = Preserve(rd.title, Start + 1);
-                        rd.urlDete = Preserve(rd.urlDete, Start + 1);
-                        rd.urlUrl = Preserve(rd.urlUrl, Start + 1);
-                        rd.urlUrl2 = Preserve(rd.urlUrl2, Start + 1);
-                        rd.urlType = Preserve(rd.urlType, Start + 1);
+                        Array.Resize(ref rd.title, count + 1);
+                        Array.Resize(ref rd.urlDete, count + 1);
+                        Array.Resize(ref rd.urlUrl, count + 1);
+                        Array.Resize(ref rd.urlUrl2, count + 1);
+                        Array.Resize(ref rd.urlType, count + 1);
 
-                        rd.title[Start] = pgname;
-                        rd.urlDete[Start] = "";
-                        rd.urlUrl[Start] = pgurl;
-                        rd.urlUrl2[Start] = pgurl;
-                        rd.urlType[Start] = "asx";
-                        Start += 1;
+                        rd.title[count] = pgname;
+                        rd.urlDete[count] = "";
+                        rd.urlUrl[count] = pgurl;
+                        rd.urlUrl2[count] = pgurl;
+                        rd.urlType[count] = "asx";
+                        count += 1;
 
                         // 8件とったら終了
-                        if (Start == cnt)
+                        if (count == maxCount)
                         {
                             break;
                         }
@@ -80,20 +80,6 @@ namespace FenteNor
 
                 return rd;
             }
-        }
-
-        /// <summary>
-        /// Returns a new array of the given length, copying as many existing items as fit; a null
-        /// source gives an all-null array.
-        /// </summary>
-        private static string[] Preserve(string[] source, int length)
-        {
-            string[] result = new string[length];
-            if (source != null)
-            {
-                Array.Copy(source, result, Math.Min(source.Length, length));
-            }
-            return result;
         }
     }
 }
