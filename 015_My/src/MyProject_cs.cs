@@ -180,24 +180,22 @@ namespace FenteNor
                 string Site_url = "http://webnews.asahi.co.jp/";
                 data.name = "ABC(朝日放送)";
                 data.url = Site_url;
-                var links = shcmd.getHtmlDoc("http://webnews.asahi.co.jp/frame_body.html");
+                var doc = shcmd.getHtmlDoc("http://webnews.asahi.co.jp/frame_body.html");
                 int count = 0;
                 
-                var loopTo = links.Links.Count - 1;
-                for (int i = 0; i <= loopTo; i++)
+                for (int i = 0; i <= doc.Links.Count - 1; i++)
                 {
-                    if ((links.Links[i].InnerText != null) && (links.Links[i].GetAttribute("HREF").ToString().IndexOf("abc_") > -1))
+                    if ((doc.Links[i].InnerText != null) && (doc.Links[i].GetAttribute("HREF").ToString().IndexOf("abc_") > -1))
                     {
-                        string url = links.Links[i].GetAttribute("HREF").ToString();
-                        string title = links.Links[i].InnerText;
-                        System.Windows.Forms.HtmlDocument links_asx = shcmd.getHtmlDoc(url);
+                        string url = doc.Links[i].GetAttribute("HREF").ToString();
+                        string title = doc.Links[i].InnerText;
+                        System.Windows.Forms.HtmlDocument articleDoc = shcmd.getHtmlDoc(url);
                         
-                        int loopTo1 = links_asx.Links.Count - 1;
-                        for (int j = 0; j <= loopTo1; j++)
+                        for (int j = 0; j <= articleDoc.Links.Count - 1; j++)
                         {
-                            if ((links_asx.Links[j].InnerText == null) && (links_asx.Links[j].GetAttribute("HREF").ToString().IndexOf("l.asx") > -1))
+                            if ((articleDoc.Links[j].InnerText == null) && (articleDoc.Links[j].GetAttribute("HREF").ToString().IndexOf("l.asx") > -1))
                             {
-                                url = links_asx.Links[j].GetAttribute("HREF").ToString();
+                                url = articleDoc.Links[j].GetAttribute("HREF").ToString();
                                 break;
                             }
                         }
@@ -205,11 +203,11 @@ namespace FenteNor
                         if (url.IndexOf("l.asx") == -1) continue;
 
                         System.Console.WriteLine(url + "------" + title);
-                        data.title = (string[])Microsoft.VisualBasic.CompilerServices.Utils.CopyArray((System.Array)data.title, new string[count + 1]);
-                        data.urlDete = (string[])Microsoft.VisualBasic.CompilerServices.Utils.CopyArray((System.Array)data.urlDete, new string[count + 1]);
-                        data.urlUrl = (string[])Microsoft.VisualBasic.CompilerServices.Utils.CopyArray((System.Array)data.urlUrl, new string[count + 1]);
-                        data.urlUrl2 = (string[])Microsoft.VisualBasic.CompilerServices.Utils.CopyArray((System.Array)data.urlUrl2, new string[count + 1]);
-                        data.urlType = (string[])Microsoft.VisualBasic.CompilerServices.Utils.CopyArray((System.Array)data.urlType, new string[count + 1]);
+                        System.Array.Resize(ref data.title, count + 1);
+                        System.Array.Resize(ref data.urlDete, count + 1);
+                        System.Array.Resize(ref data.urlUrl, count + 1);
+                        System.Array.Resize(ref data.urlUrl2, count + 1);
+                        System.Array.Resize(ref data.urlType, count + 1);
                         data.title[count] = title;
                         data.urlDete[count] = "";
                         data.urlUrl[count] = url;
