@@ -19,7 +19,7 @@ namespace FenteNor
         {
             get
             {
-                int int_array;
+                int count;
                 CatchPlugin.SheradCmd SheradCmd1 = new CatchPlugin.SheradCmd();
 
                 CatchPlugin.returnData returnData1 = new CatchPlugin.returnData();
@@ -31,15 +31,15 @@ namespace FenteNor
                 HtmlDocument Doc;
                 Doc = SheradCmd1.getHtmlDoc("http://www.ybc.co.jp/news/index.shtml");//HTML文と同列になるイメージ
                 //配列の増幅数
-                int_array = 0;
+                count = 0;
                 //リンク数
-                int link_ = 5;
+                int maxCount = 5;
 
-                for (int i_1 = 0; i_1 <= Doc.Links.Count - 1; i_1++)
+                for (int i = 0; i <= Doc.Links.Count - 1; i++)
                 {
-                    if (Doc.Links[i_1].InnerHtml != null)
+                    if (Doc.Links[i].InnerHtml != null)
                     {//<A>タグの中身が存在する場合
-                        string tagInnerHTML = Doc.Links[i_1].InnerHtml;//<A>タグ
+                        string tagInnerHTML = Doc.Links[i].InnerHtml;//<A>タグ
                         // A link counts only when its inner markup has both the popup call and the
                         // b256.gif button image, so text links to the same popup are skipped.
                         if (tagInnerHTML.IndexOf("MM_openBrWindow(") > -1 & tagInnerHTML.IndexOf("b256.gif") > -1)
@@ -59,27 +59,27 @@ namespace FenteNor
                             // The title is the text of the third ancestor element, which depends
                             // on the page's table layout; a layout change throws on a null parent
                             // or yields the wrong text.
-                            string tagText = Doc.Links[i_1].Parent.Parent.Parent.InnerText;
+                            string tagText = Doc.Links[i].Parent.Parent.Parent.InnerText;
                             Console.WriteLine(url);
-                            // All five arrays are grown together to int_array + 1 so each index
+                            // All five arrays are grown together to count + 1 so each index
                             // holds one item; a null array starts at length one.
-                            Array.Resize(ref returnData1.title, int_array + 1);
+                            Array.Resize(ref returnData1.title, count + 1);
 
-                            Array.Resize(ref returnData1.urlDete, int_array + 1);
-                            Array.Resize(ref returnData1.urlUrl, int_array + 1);
-                            Array.Resize(ref returnData1.urlUrl2, int_array + 1);
-                            Array.Resize(ref returnData1.urlType, int_array + 1);
+                            Array.Resize(ref returnData1.urlDete, count + 1);
+                            Array.Resize(ref returnData1.urlUrl, count + 1);
+                            Array.Resize(ref returnData1.urlUrl2, count + 1);
+                            Array.Resize(ref returnData1.urlType, count + 1);
 
-                            returnData1.title[int_array] = tagText;
-                            returnData1.urlDete[int_array] = "";
-                            returnData1.urlUrl[int_array] = url;
-                            returnData1.urlUrl2[int_array] = url;
-                            returnData1.urlType[int_array] = "asx";
+                            returnData1.title[count] = tagText;
+                            returnData1.urlDete[count] = "";
+                            returnData1.urlUrl[count] = url;
+                            returnData1.urlUrl2[count] = url;
+                            returnData1.urlType[count] = "asx";
 
-                            int_array += 1;
-                            // Stops after link_ items, so at most five are returned; with no match
-                            // the arrays stay null.
-                            if (int_array == link_)
+                            count += 1;
+                            // Stops after maxCount items, so at most five are returned; with no
+                            // match the arrays stay null.
+                            if (count == maxCount)
                             {
                                 break;
                             }
