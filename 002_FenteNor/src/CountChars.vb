@@ -11,7 +11,7 @@ Public Class CountChars
     Public ReadOnly Property GetData() As CatchPlugin.returnData Implements CatchPlugin.IPlugin.GetData
         Get
             Dim r_text As String
-            Dim max_cnt As Integer
+            Dim line_no As Integer
             Dim my_cnt As Integer
             Dim r_title As String
             Dim r_href As String
@@ -28,13 +28,13 @@ Public Class CountChars
             r_text = o_SheradCmd.load_text("http://www.so-net.ne.jp/streaming/sports/data.html", "SHIFT_JIS")
             Dim line() As String = r_text.Split(ControlChars.Lf)
             my_cnt = 0
-            For max_cnt = 0 To line.Length - 1
-                Console.WriteLine(line(max_cnt))
+            For line_no = 0 To line.Length - 1
+                Console.WriteLine(line(line_no))
                 ' Only lines holding both the movieID and moviePath markers become entries, one
                 ' title/path pair per line.
-                If line(max_cnt).LastIndexOf("movieID:") > -1 And line(max_cnt).LastIndexOf("moviePath:") > -1 Then
-                    r_href = o_SheradCmd.SepSering(line(max_cnt), "moviePath:'", "',")
-                    r_title = o_SheradCmd.SepSering(line(max_cnt), "movieText:'", "',")
+                If line(line_no).LastIndexOf("movieID:") > -1 And line(line_no).LastIndexOf("moviePath:") > -1 Then
+                    r_href = o_SheradCmd.SepSering(line(line_no), "moviePath:'", "',")
+                    r_title = o_SheradCmd.SepSering(line(line_no), "movieText:'", "',")
                     Console.WriteLine(r_href & "------" & r_title)
 
                     ' Grow all five parallel arrays to the same index together so an entry keeps
@@ -55,7 +55,7 @@ Public Class CountChars
 
                     my_cnt = my_cnt + 1
                 End If
-            Next max_cnt
+            Next line_no
             Return o_returnData
         End Get
     End Property
