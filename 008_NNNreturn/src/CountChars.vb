@@ -24,7 +24,7 @@ Public Class CountChars
             Dim htm As String
             Dim i As Integer
             Dim plus As Integer
-            Dim Links As HtmlDocument
+            Dim doc As HtmlDocument
             Dim Url As String
             Dim cnt As Integer
             Dim title1 As String
@@ -36,14 +36,14 @@ Public Class CountChars
             rd.url = Url
 
             htm = ss.load_text(Url, "UTF-8")
-            Links = ss.getHtmlDoc(Url)
+            doc = ss.getHtmlDoc(Url)
 
             cnt = 0
-            For i = 0 To Links.Links.Count - 1
-                If Not (Links.Links(i).InnerText Is Nothing) Then
+            For i = 0 To doc.Links.Count - 1
+                If Not (doc.Links(i).InnerText Is Nothing) Then
 
 
-                    If Links.Links(i).InnerText.IndexOf("特集一覧へ") > -1 Then
+                    If doc.Links(i).InnerText.IndexOf("特集一覧へ") > -1 Then
                         plus = i
                         Exit For
                     End If
@@ -52,22 +52,22 @@ Public Class CountChars
             Next
 
             cnt = 0
-            For i = 0 To Links.Links.Count - 1
+            For i = 0 To doc.Links.Count - 1
 
                 ' Only links that wrap the 300k player icon and open a popup through
                 ' MM_openBrWindow count as videos.
-                If Links.Links(i).InnerHtml.IndexOf("images/wmp300.gif") > -1 Then
-                    If Links.Links(i).OuterHtml.ToString.IndexOf("MM_openBrWindow('") > -1 Then
+                If doc.Links(i).InnerHtml.IndexOf("images/wmp300.gif") > -1 Then
+                    If doc.Links(i).OuterHtml.ToString.IndexOf("MM_openBrWindow('") > -1 Then
                         ' The playlist address joins the text found between "cgi?movie=" and
                         ' ".cgi." with the "_300k.asx" suffix.
-                        url1 = "http://www.ntv.co.jp/news/asx/" & ss.SepSering(Links.Links(i).OuterHtml.ToString, "cgi?movie=", ".cgi.") & "_300k.asx"
+                        url1 = "http://www.ntv.co.jp/news/asx/" & ss.SepSering(doc.Links(i).OuterHtml.ToString, "cgi?movie=", ".cgi.") & "_300k.asx"
 
                         ' The title comes from the parent of the link three places before the
                         ' video icon; an empty result falls back to the outer text of the
                         ' icon's grandparent.
-                        title1 = ss.SepSering(Links.Links(i - 3).Parent.OuterHtml.ToString, ".html"">", "</A>")
+                        title1 = ss.SepSering(doc.Links(i - 3).Parent.OuterHtml.ToString, ".html"">", "</A>")
                         If title1 = "" Then
-                            title1 = Links.Links(i).Parent.Parent.OuterText.ToString
+                            title1 = doc.Links(i).Parent.Parent.OuterText.ToString
 
                         End If
 
