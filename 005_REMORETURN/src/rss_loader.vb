@@ -161,14 +161,12 @@ Module app_rss
         docXML.XmlResolver = Nothing
         Try
             docXML.Load(myurl)
-            Dim xn As XmlNode = docXML.DocumentElement
             Console.WriteLine("XMLの読み込み完了")
-            Return xn
+            Return docXML.DocumentElement
 
         Catch ex As Exception
             Console.WriteLine(myurl & ": " & ex.Message)
-            Dim xn As XmlNode = docXML.DocumentElement
-            Return xn
+            Return docXML.DocumentElement
         End Try
     End Function
 
@@ -177,10 +175,10 @@ Module app_rss
     '**************************************************************************************
     Public Sub downloadmediaload(ByVal uri As String, ByVal mypath As String)
         Try
-            Dim today As New Uri(uri)
+            Dim mediaUri As New Uri(uri)
             ' Only one download runs at a time. A call while the client is busy is dropped
             ' silently, and a malformed URI only writes a console line.
-            If myWebClient.IsBusy = False Then myWebClient.DownloadFileAsync(today, mypath)
+            If myWebClient.IsBusy = False Then myWebClient.DownloadFileAsync(mediaUri, mypath)
 
         Catch ex As Exception
             Console.WriteLine(mypath & "ダウンロードがキャンセルされました。")
