@@ -237,17 +237,17 @@ Module youtubeModule
         Dim searchFlg As Boolean
         Dim youtubeUrl As String = ""
         Dim YouId As Integer = -1
-        Dim myGetDate As nameAndUrl = New nameAndUrl
-        Dim falseDate As nameAndUrl = New nameAndUrl
+        Dim myGetData As nameAndUrl = New nameAndUrl
+        Dim falseData As nameAndUrl = New nameAndUrl
         Dim fileType As String
         Dim fileMyPath As String
 
-        myGetDate.myName = ""
-        myGetDate.myUrl = ""
-        myGetDate.myType = ""
-        falseDate.myName = "false"
-        falseDate.myUrl = ""
-        falseDate.myType = ""
+        myGetData.myName = ""
+        myGetData.myUrl = ""
+        myGetData.myType = ""
+        falseData.myName = "false"
+        falseData.myUrl = ""
+        falseData.myType = ""
         ' Only these four escapes are decoded, so that wrapped targets can be matched by plain
         ' prefix below. This has to happen before GetExtension, so the extension is read from the
         ' decoded URL.
@@ -303,32 +303,32 @@ Module youtubeModule
             ' have no leading dot.
             For i = 0 To WMkaku.Length - 1
                 If fileType = "." & WMkaku(i) Then
-                    myGetDate.myName = myUrl
-                    myGetDate.myUrl = myUrl
-                    myGetDate.myType = WMkaku(i)
+                    myGetData.myName = myUrl
+                    myGetData.myUrl = myUrl
+                    myGetData.myType = WMkaku(i)
 
-                    Return myGetDate
+                    Return myGetData
                 End If
             Next
             'QuickTime
             Dim q As Integer
             For q = 0 To QTkaku.Length - 1
                 If fileType = "." & QTkaku(q) Then
-                    myGetDate.myName = myUrl
-                    myGetDate.myUrl = myUrl
-                    myGetDate.myType = "QT"
+                    myGetData.myName = myUrl
+                    myGetData.myUrl = myUrl
+                    myGetData.myType = "QT"
 
-                    Return myGetDate
+                    Return myGetData
                 End If
             Next
             Dim z As Integer
             For z = 0 To ExtraKaku.Length - 1
                 If fileType = "." & ExtraKaku(z) Then
-                    myGetDate.myName = myUrl
-                    myGetDate.myUrl = myUrl
-                    myGetDate.myType = ExtraKaku(z)
+                    myGetData.myName = myUrl
+                    myGetData.myUrl = myUrl
+                    myGetData.myType = ExtraKaku(z)
 
-                    Return myGetDate
+                    Return myGetData
                 End If
             Next
 
@@ -352,26 +352,26 @@ Module youtubeModule
                 ' the page rather than reporting a failure.
                 If html = "" Then
 
-                    Return myGetDate
+                    Return myGetData
 
                 End If
                 Dim nameStr As String = Catchplug.SepSering(html, "metaInfo['0']['contents_title']='", "';")
                 If nameStr = "" Then
 
-                    Return myGetDate
+                    Return myGetData
 
                 End If
 
-                myGetDate.myName = "Yahoo!動画 - " & nameStr
-                myGetDate.myUrl = myUrl
+                myGetData.myName = "Yahoo!動画 - " & nameStr
+                myGetData.myUrl = myUrl
 
-                myGetDate.myType = "yah"
+                myGetData.myType = "yah"
 
-                Return myGetDate
+                Return myGetData
 
             Catch er As Exception
             End Try
-            Return myGetDate
+            Return myGetData
 
 
         End If
@@ -389,20 +389,20 @@ Module youtubeModule
                 Dim webId As String = Catchplug.SepSering(myUrl, "movieid=", "&")
                 If setumei = "" Or webId = "" Then
 
-                    Return myGetDate
+                    Return myGetData
 
                 End If
-                myGetDate.myName = "BIGLOBEストリーム - "
+                myGetData.myName = "BIGLOBEストリーム - "
 
-                myGetDate.myUrl = myUrl
+                myGetData.myUrl = myUrl
 
-                myGetDate.myType = "big"
+                myGetData.myType = "big"
 
-                Return myGetDate
+                Return myGetData
 
             Catch er As Exception
             End Try
-            Return myGetDate
+            Return myGetData
 
 
         End If
@@ -439,7 +439,7 @@ Module youtubeModule
             If addYoutube.myName <> "" Then
                 Return addYoutube
             Else
-                Return falseDate
+                Return falseData
 
             End If
 
@@ -453,7 +453,7 @@ Module youtubeModule
             If addYoutube.myName <> "" Then
                 Return addYoutube
             Else
-                Return falseDate
+                Return falseData
 
             End If
 
@@ -465,7 +465,7 @@ Module youtubeModule
             If addYoutube.myName <> "" Then
                 Return addYoutube
             Else
-                Return falseDate
+                Return falseData
 
             End If
 
@@ -479,7 +479,7 @@ Module youtubeModule
             If addYoutube.myName <> "" Then
                 Return addYoutube
             Else
-                Return falseDate
+                Return falseData
 
             End If
 
@@ -491,7 +491,7 @@ Module youtubeModule
             If addYoutube.myName <> "" Then
                 Return addYoutube
             Else
-                Return falseDate
+                Return falseData
 
             End If
 
@@ -503,7 +503,7 @@ Module youtubeModule
             If addYoutube.myName <> "" Then
                 Return addYoutube
             Else
-                Return falseDate
+                Return falseData
 
             End If
         ElseIf myUrl.IndexOf("http://youtubech.com/test/read.cgi/") > -1 Then
@@ -513,7 +513,7 @@ Module youtubeModule
             If addYoutube.myName <> "" Then
                 Return addYoutube
             Else
-                Return falseDate
+                Return falseData
 
             End If
 
@@ -525,16 +525,16 @@ Module youtubeModule
             Dim myTitle = Catchplug.SepSering(html, "<div class=""title"" title=""", """>")
             ' A page with no title block is reported as a failed lookup ("false"), not as
             ' unrecognised.
-            If myTitle = "" Then Return falseDate
+            If myTitle = "" Then Return falseData
             Dim flvUrl As String = "http://video.google.com/videofile/.flv?" & youtubeUrl.Replace("http://video.google.com/videoplay?", "") & "&itag=5"
 
-            myGetDate.myName = myTitle
-            myGetDate.myUrl = youtubeUrl
+            myGetData.myName = myTitle
+            myGetData.myUrl = youtubeUrl
 
 
-            myGetDate.myType = "FLV"
+            myGetData.myType = "FLV"
 
-            Return myGetDate
+            Return myGetData
 
 
         ElseIf myUrl.IndexOf("videoplay?docid") > -1 Then
@@ -545,16 +545,16 @@ Module youtubeModule
             youtubeUrl = "http://video.google.com/videoplay?" & youtubeUrl
             Dim html As String = Catchplug.load_text(youtubeUrl, "UTF-8")
             Dim myTitle = Catchplug.SepSering(html, "<div class=""title"" title=""", """>")
-            If myTitle = "" Then Return falseDate
+            If myTitle = "" Then Return falseData
             Dim flvUrl As String = "http://video.google.com/videofile/.flv?" & youtubeUrl.Replace("http://video.google.com/videoplay?", "") & "&itag=5"
 
-            myGetDate.myName = myTitle
-            myGetDate.myUrl = youtubeUrl
+            myGetData.myName = myTitle
+            myGetData.myUrl = youtubeUrl
 
 
-            myGetDate.myType = "FLV"
+            myGetData.myType = "FLV"
 
-            Return myGetDate
+            Return myGetData
 
         ElseIf myUrl.IndexOf("http://vision.ameba.jp/watch.do?") = 0 Then 'Ameba
             youtubeUrl = Catchplug.SepSering(myUrl, "http://vision.ameba.jp/watch.do?movie=", "&")
@@ -562,15 +562,15 @@ Module youtubeModule
             youtubeUrl = "http://vision.ameba.jp/watch.do?movie=" & youtubeUrl
             Dim html As String = Catchplug.load_text(youtubeUrl, "UTF-8")
             Dim myTitle As String = Catchplug.SepSering(html, "<title>", "</title>")
-            If myTitle = "" Then Return falseDate
+            If myTitle = "" Then Return falseData
 
-            myGetDate.myName = myTitle.Replace("みんなでつくるネットTV｜AmebaVision", "")
-            myGetDate.myUrl = youtubeUrl
+            myGetData.myName = myTitle.Replace("みんなでつくるネットTV｜AmebaVision", "")
+            myGetData.myUrl = youtubeUrl
 
 
-            myGetDate.myType = "FLV"
+            myGetData.myType = "FLV"
 
-            Return myGetDate
+            Return myGetData
 
         ElseIf myUrl.IndexOf("http://www.ifilm.com/video/") = 0 Or _
         myUrl.IndexOf("http://www.ifilm.com/ifilmdetail/") = 0 Then
@@ -579,16 +579,16 @@ Module youtubeModule
             Dim html As String = Catchplug.load_text(youtubeUrl, "UTF-8")
             Dim myTitle As String = Catchplug.SepSering(html, "<title>", "</title>").Replace(vbTab, "")
 
-            If myTitle = "" Then Return falseDate
+            If myTitle = "" Then Return falseData
 
             ' Line breaks and tabs are removed so the playlist shows a single line.
-            myGetDate.myName = myTitle.Replace(vbCrLf, "").Replace(vbLf, "").Replace(vbCrLf, "").Replace(vbCr, "").Replace(vbTab, "")
-            myGetDate.myUrl = youtubeUrl
+            myGetData.myName = myTitle.Replace(vbCrLf, "").Replace(vbLf, "").Replace(vbCrLf, "").Replace(vbCr, "").Replace(vbTab, "")
+            myGetData.myUrl = youtubeUrl
 
 
-            myGetDate.myType = "FLV"
+            myGetData.myType = "FLV"
 
-            Return myGetDate
+            Return myGetData
 
         ElseIf myUrl.IndexOf("http://www.ebitv.jp/video.php?id=") = 0 Then
             youtubeUrl = myUrl
@@ -596,15 +596,15 @@ Module youtubeModule
             Dim html As String = Catchplug.load_text(youtubeUrl, "euc-jp")
             Dim myTitle = Catchplug.SepSering(html, "<h2>", "</h2>")
 
-            If myTitle = "" Then Return falseDate
+            If myTitle = "" Then Return falseData
 
-            myGetDate.myName = myTitle
-            myGetDate.myUrl = youtubeUrl
+            myGetData.myName = myTitle
+            myGetData.myUrl = youtubeUrl
 
 
-            myGetDate.myType = "FLV"
+            myGetData.myType = "FLV"
 
-            Return myGetDate
+            Return myGetData
 
 
         ElseIf myUrl.IndexOf("http://www.watchme.tv/v/?mid=") = 0 Then
@@ -613,63 +613,63 @@ Module youtubeModule
             Dim html As String = Catchplug.load_text(youtubeUrl, "UTF-8")
             Dim myTitle = Catchplug.SepSering(html, "<title>", "</title>")
 
-            If myTitle = "" Then Return falseDate
+            If myTitle = "" Then Return falseData
 
-            myGetDate.myName = myTitle
-            myGetDate.myUrl = youtubeUrl
+            myGetData.myName = myTitle
+            myGetData.myUrl = youtubeUrl
 
 
-            myGetDate.myType = "FLV"
+            myGetData.myType = "FLV"
 
-            Return myGetDate
+            Return myGetData
         ElseIf myUrl.IndexOf("http://peevee.tv/viewvideo.jspx?Movie=") = 0 Then
             youtubeUrl = myUrl
 
             Dim html As String = Catchplug.load_text(youtubeUrl, "UTF-8")
             Dim myTitle = Catchplug.SepSering(html, "<title>", "</title>")
 
-            If myTitle = "" Then Return falseDate
+            If myTitle = "" Then Return falseData
 
-            myGetDate.myName = myTitle
-            myGetDate.myUrl = youtubeUrl
+            myGetData.myName = myTitle
+            myGetData.myUrl = youtubeUrl
 
 
-            myGetDate.myType = "FLV"
+            myGetData.myType = "FLV"
 
-            Return myGetDate
+            Return myGetData
         ElseIf myUrl.IndexOf("http://photozou.jp/photo/show/") = 0 Then
             youtubeUrl = myUrl
 
             Dim html As String = Catchplug.load_text(youtubeUrl, "UTF-8")
             Dim myTitle = Catchplug.SepSering(html, "<title>", "</title>")
 
-            If myTitle = "" Then Return falseDate
+            If myTitle = "" Then Return falseData
             ' The page must reference the player swf; without it the page is not treated as a
             ' video.
-            If html.IndexOf("UnohMoviePlayer.swf") = -1 Then Return falseDate
+            If html.IndexOf("UnohMoviePlayer.swf") = -1 Then Return falseData
 
-            myGetDate.myName = myTitle.Replace("写真共有", "")
-            myGetDate.myUrl = youtubeUrl
+            myGetData.myName = myTitle.Replace("写真共有", "")
+            myGetData.myUrl = youtubeUrl
 
 
-            myGetDate.myType = "FLV"
+            myGetData.myType = "FLV"
 
-            Return myGetDate
+            Return myGetData
         ElseIf myUrl.IndexOf("http://stage6.divx.com/") = 0 And (myUrl.IndexOf("/video/") > -1 Or myUrl.IndexOf("/videos/") > -1) Then
             youtubeUrl = myUrl
 
             Dim html As String = Catchplug.load_text(youtubeUrl, "UTF-8")
             Dim myTitle = Catchplug.SepSering(html, "<title>", "</title>").Replace("&middot;", "･").Replace("%3F", "?").Replace("%3D", "=").Replace("%26", "&")
 
-            If myTitle = "" Then Return falseDate
+            If myTitle = "" Then Return falseData
 
-            myGetDate.myName = myTitle
-            myGetDate.myUrl = youtubeUrl
+            myGetData.myName = myTitle
+            myGetData.myUrl = youtubeUrl
 
 
-            myGetDate.myType = "divx"
+            myGetData.myType = "divx"
 
-            Return myGetDate
+            Return myGetData
 
         ElseIf myUrl.IndexOf("http://www.dailymotion.com/") = 0 And myUrl.IndexOf("/video/") > -1 Then
             youtubeUrl = myUrl
@@ -678,95 +678,95 @@ Module youtubeModule
             Dim myTitle = Catchplug.SepSering(html, "<h1 class=""nav with_uptitle"">", "</h1>")
 
             ' Titles marked "(private)" are rejected.
-            If myTitle = "" Or myTitle.indexof("(private)") > -1 Then Return falseDate
+            If myTitle = "" Or myTitle.indexof("(private)") > -1 Then Return falseData
 
-            myGetDate.myName = myTitle
-            myGetDate.myUrl = youtubeUrl
+            myGetData.myName = myTitle
+            myGetData.myUrl = youtubeUrl
 
 
-            myGetDate.myType = "FLV"
+            myGetData.myType = "FLV"
 
-            Return myGetDate
+            Return myGetData
         ElseIf myUrl.IndexOf("http://soapbox.msn.com/video.aspx?vid=") = 0 Then
             youtubeUrl = myUrl
 
             Dim html As String = Catchplug.load_text(youtubeUrl, "UTF-8")
             Dim myTitle = Catchplug.SepSering(html, "<title>", "</title>")
 
-            If myTitle = "" Then Return falseDate
+            If myTitle = "" Then Return falseData
 
-            myGetDate.myName = myTitle
-            myGetDate.myUrl = youtubeUrl
+            myGetData.myName = myTitle
+            myGetData.myUrl = youtubeUrl
 
 
-            myGetDate.myType = "FLV"
+            myGetData.myType = "FLV"
 
-            Return myGetDate
+            Return myGetData
         ElseIf myUrl.IndexOf("http://grouper.com/video/MediaDetails.aspx?id=") = 0 Then
             youtubeUrl = myUrl
 
             Dim html As String = Catchplug.load_text(youtubeUrl, "UTF-8")
             Dim myTitle = Catchplug.SepSering(html, "<title>", "</title>").Replace(vbTab, "")
 
-            If myTitle = "" Then Return falseDate
+            If myTitle = "" Then Return falseData
 
-            myGetDate.myName = myTitle.Replace(vbCrLf, "").Replace(ControlChars.Lf, "").Replace(vbCrLf, "").Replace(ControlChars.Cr, "").Replace(ControlChars.Tab, "")
-            myGetDate.myUrl = youtubeUrl
+            myGetData.myName = myTitle.Replace(vbCrLf, "").Replace(ControlChars.Lf, "").Replace(vbCrLf, "").Replace(ControlChars.Cr, "").Replace(ControlChars.Tab, "")
+            myGetData.myUrl = youtubeUrl
 
 
-            myGetDate.myType = "FLV"
+            myGetData.myType = "FLV"
 
-            Return myGetDate
+            Return myGetData
         ElseIf myUrl.IndexOf("http://www.veoh.com/videos/") = 0 Or myUrl.IndexOf("http://www.veoh.com/videoDetails.html?v=") = 0 Then
             youtubeUrl = myUrl
 
             Dim html As String = Catchplug.load_text(youtubeUrl, "UTF-8")
             Dim myTitle = Catchplug.SepSering(html, "<title>", "</title>").Replace(vbTab, "").Replace("Online Video: ", "").Replace("Video Network", "")
 
-            If myTitle = "" Then Return falseDate
+            If myTitle = "" Then Return falseData
 
-            myGetDate.myName = myTitle.Replace(vbCrLf, "").Replace(ControlChars.Lf, "").Replace(vbCrLf, "").Replace(ControlChars.Cr, "").Replace(ControlChars.Tab, "")
-            myGetDate.myUrl = youtubeUrl
+            myGetData.myName = myTitle.Replace(vbCrLf, "").Replace(ControlChars.Lf, "").Replace(vbCrLf, "").Replace(ControlChars.Cr, "").Replace(ControlChars.Tab, "")
+            myGetData.myUrl = youtubeUrl
 
 
-            myGetDate.myType = "FLV"
+            myGetData.myType = "FLV"
 
-            Return myGetDate
+            Return myGetData
         ElseIf myUrl.IndexOf("http://eyevio.jp/movie/") = 0 Then
             youtubeUrl = myUrl
 
             Dim html As String = Catchplug.load_text(youtubeUrl, "UTF-8")
             Dim myTitle = Catchplug.SepSering(html, "<title>", "</title>").Replace(vbTab, "")
 
-            If myTitle = "" Then Return falseDate
+            If myTitle = "" Then Return falseData
 
-            myGetDate.myName = myTitle.Replace(vbCrLf, "").Replace(ControlChars.Lf, "").Replace(vbCrLf, "").Replace(ControlChars.Cr, "").Replace(ControlChars.Tab, "")
-            myGetDate.myUrl = youtubeUrl
+            myGetData.myName = myTitle.Replace(vbCrLf, "").Replace(ControlChars.Lf, "").Replace(vbCrLf, "").Replace(ControlChars.Cr, "").Replace(ControlChars.Tab, "")
+            myGetData.myUrl = youtubeUrl
 
 
-            myGetDate.myType = "FLV"
+            myGetData.myType = "FLV"
 
-            Return myGetDate
+            Return myGetData
         ElseIf myUrl.IndexOf("http://eyevio.jp/channel/searchword") = 0 Then
             youtubeUrl = myUrl.Replace("http://eyevio.jp/channel/searchword", "")
             youtubeUrl = "http://eyevio.jp/movie/" & Catchplug.SepSering(youtubeUrl, "/", "?")
             Dim html As String = Catchplug.load_text(youtubeUrl, "UTF-8")
             Dim myTitle = Catchplug.SepSering(html, "<title>", "</title>").Replace(vbTab, "")
 
-            If myTitle = "" Then Return falseDate
+            If myTitle = "" Then Return falseData
 
-            myGetDate.myName = myTitle.Replace(vbCrLf, "").Replace(ControlChars.Lf, "").Replace(vbCrLf, "").Replace(ControlChars.Cr, "").Replace(ControlChars.Tab, "")
-            myGetDate.myUrl = youtubeUrl
+            myGetData.myName = myTitle.Replace(vbCrLf, "").Replace(ControlChars.Lf, "").Replace(vbCrLf, "").Replace(ControlChars.Cr, "").Replace(ControlChars.Tab, "")
+            myGetData.myUrl = youtubeUrl
 
 
-            myGetDate.myType = "FLV"
+            myGetData.myType = "FLV"
 
-            Return myGetDate
+            Return myGetData
 
 
         End If
         ' Reaching here means no rule matched; the empty name tells the caller to scan the page.
-        Return myGetDate
+        Return myGetData
 
     End Function
     ''' <summary>
@@ -779,13 +779,13 @@ Module youtubeModule
         Dim titleStr As String = ""
 
         Dim YouId As Integer = -1
-        Dim myGetDate As nameAndUrl
+        Dim myGetData As nameAndUrl
         msgFormActive = True
         ' msgFormActive is set True first, so an Escape left over from an earlier run does not
         ' cancel this one.
-        myGetDate = linkCheck(myUrl)
-        If myGetDate.myName <> "" Then
-            FlvlistmakeOneLink(myGetDate.myName, myGetDate.myUrl, myGetDate.myType)
+        myGetData = linkCheck(myUrl)
+        If myGetData.myName <> "" Then
+            FlvlistmakeOneLink(myGetData.myName, myGetData.myUrl, myGetData.myType)
             Exit Sub
         End If
 
@@ -797,11 +797,11 @@ Module youtubeModule
             Dim MovieIDcc As Integer
             For MovieIDcc = 0 To MovieIdArray.Length - 1
                 If msgFormActive = False Then Exit Sub
-                Dim ejviodUrl As String = "http://eyevio.jp/movie/" & MovieIdArray(MovieIDcc)
-                Dim ejiodhtml As String = Catchplug.load_text(ejviodUrl, "UTF-8")
-                Dim myTitle = Catchplug.SepSering(ejiodhtml, "<title>", "</title>").Replace(vbTab, "")
-                Console.WriteLine(ejviodUrl)
-                FlvlistmakeOneLink(myTitle, ejviodUrl, "FLV")
+                Dim eyevioUrl As String = "http://eyevio.jp/movie/" & MovieIdArray(MovieIDcc)
+                Dim eyevioHtml As String = Catchplug.load_text(eyevioUrl, "UTF-8")
+                Dim myTitle = Catchplug.SepSering(eyevioHtml, "<title>", "</title>").Replace(vbTab, "")
+                Console.WriteLine(eyevioUrl)
+                FlvlistmakeOneLink(myTitle, eyevioUrl, "FLV")
             Next
             Exit Sub
         End If
@@ -880,21 +880,21 @@ Module youtubeModule
         ' used.
         If mygethDoc.MyHTMLtext.ToLower.IndexOf("<object") > -1 And mygethDoc.MyHTMLtext.ToLower.IndexOf("<param name") > -1 _
             And mygethDoc.MyHTMLtext.ToLower.IndexOf(".asx"">") > -1 Then
-            Dim mp3File As Integer = mygethDoc.MyHTMLtext.ToLower.IndexOf(".asx""")
-            If mp3File > -1 Then
-                Dim mp3Start As Integer = mygethDoc.MyHTMLtext.ToLower.LastIndexOf("""", mp3File)
-                If mp3Start > -1 Then
+            Dim asxIndex As Integer = mygethDoc.MyHTMLtext.ToLower.IndexOf(".asx""")
+            If asxIndex > -1 Then
+                Dim asxStart As Integer = mygethDoc.MyHTMLtext.ToLower.LastIndexOf("""", asxIndex)
+                If asxStart > -1 Then
                     ' Takes the text after the opening quote up to the end of ".asx". With the
                     ' quote at 10 and ".asx" at 15, this is Substring(11, 8), which covers
                     ' positions 11 to 18.
-                    Dim mp3Name As String = mygethDoc.MyHTMLtext.Substring(mp3Start + 1, mp3File - mp3Start + 3)
+                    Dim asxName As String = mygethDoc.MyHTMLtext.Substring(asxStart + 1, asxIndex - asxStart + 3)
                     ' A quote or angle bracket means the span runs across markup instead of
                     ' covering one attribute value, so nothing is added.
-                    If mp3Name.IndexOf("""") > -1 Or mp3Name.IndexOf("<") > -1 Or mp3Name.IndexOf(">") > -1 Then
+                    If asxName.IndexOf("""") > -1 Or asxName.IndexOf("<") > -1 Or asxName.IndexOf(">") > -1 Then
                         MsgFormDispose()
                         Exit Sub
-                    ElseIf mp3Name.IndexOf("http://") = 0 Then
-                        FlvlistmakeOneLink(mp3Name, mp3Name, "asx")
+                    ElseIf asxName.IndexOf("http://") = 0 Then
+                        FlvlistmakeOneLink(asxName, asxName, "asx")
                         addFlg = True
                         MsgFormDispose()
                         Exit Sub
@@ -905,7 +905,7 @@ Module youtubeModule
                     For myNowCt = 0 To myNowArry.Length - 2
                         myStrNow = myStrNow & myNowArry(myNowCt) & "/"
                     Next
-                    FlvlistmakeOneLink(myStrNow & mp3Name, myStrNow & mp3Name, "asx")
+                    FlvlistmakeOneLink(myStrNow & asxName, myStrNow & asxName, "asx")
                     addFlg = True
                     MsgFormDispose()
                     Exit Sub
@@ -929,13 +929,13 @@ Module youtubeModule
     ''' </summary>
     Private Function CheckResponseUrl(ByVal myurl As String) As String
 
-        Dim mryReq As HttpWebRequest = DirectCast(WebRequest.Create(myurl), HttpWebRequest)
-        mryReq.UserAgent = "Mozilla/4.0 (compatible; MSIE 6.0; Windows XP)"
+        Dim myReq As HttpWebRequest = DirectCast(WebRequest.Create(myurl), HttpWebRequest)
+        myReq.UserAgent = "Mozilla/4.0 (compatible; MSIE 6.0; Windows XP)"
 
 
         Dim resp As HttpWebResponse = Nothing
         Try
-            resp = DirectCast(mryReq.GetResponse(), HttpWebResponse)
+            resp = DirectCast(myReq.GetResponse(), HttpWebResponse)
             Return resp.ResponseUri.ToString()
 
         Catch ex As WebException
@@ -974,26 +974,26 @@ Module youtubeModule
         End If
         NowDataFlv = saveFlv
 
-        Dim rccc As Integer = 0
+        Dim count As Integer = 0
         If NowDataFlv.title Is Nothing Then
-            rccc = 0
+            count = 0
         Else
-            rccc = NowDataFlv.title.Length
+            count = NowDataFlv.title.Length
         End If
-        Console.WriteLine("FLVの数" & rccc)
+        Console.WriteLine("FLVの数" & count)
         ' Every add grows five parallel arrays to the same length and writes the same index. With
         ' 3 entries, ReDim to (3) gives length 4 and the new item goes in index 3.
-        ReDim Preserve NowDataFlv.title(rccc)
-        ReDim Preserve NowDataFlv.urlUrl(rccc)
-        ReDim Preserve NowDataFlv.urlUrl2(rccc)
-        ReDim Preserve NowDataFlv.urlDete(rccc)
-        ReDim Preserve NowDataFlv.urlType(rccc)
+        ReDim Preserve NowDataFlv.title(count)
+        ReDim Preserve NowDataFlv.urlUrl(count)
+        ReDim Preserve NowDataFlv.urlUrl2(count)
+        ReDim Preserve NowDataFlv.urlDete(count)
+        ReDim Preserve NowDataFlv.urlType(count)
 
-        NowDataFlv.title(rccc) = myname
-        NowDataFlv.urlUrl(rccc) = myUrl
-        NowDataFlv.urlUrl2(rccc) = myUrl
-        NowDataFlv.urlDete(rccc) = ""
-        NowDataFlv.urlType(rccc) = mytype
+        NowDataFlv.title(count) = myname
+        NowDataFlv.urlUrl(count) = myUrl
+        NowDataFlv.urlUrl2(count) = myUrl
+        NowDataFlv.urlDete(count) = ""
+        NowDataFlv.urlType(count) = mytype
         mainWin.ListBox1.Items.Add(myname)
         msg_tb.Text = myname & "を検出しました"
         Application.DoEvents()
@@ -1050,24 +1050,24 @@ Module youtubeModule
         End If
         NowDataFlv = saveFlv
 
-        Dim rccc As Integer = 0
+        Dim count As Integer = 0
         If NowDataFlv.title Is Nothing Then
-            rccc = 0
+            count = 0
         Else
-            rccc = NowDataFlv.title.Length
+            count = NowDataFlv.title.Length
         End If
-        Console.WriteLine("FLVの数" & rccc)
-        ReDim Preserve NowDataFlv.title(rccc)
-        ReDim Preserve NowDataFlv.urlUrl(rccc)
-        ReDim Preserve NowDataFlv.urlUrl2(rccc)
-        ReDim Preserve NowDataFlv.urlDete(rccc)
-        ReDim Preserve NowDataFlv.urlType(rccc)
+        Console.WriteLine("FLVの数" & count)
+        ReDim Preserve NowDataFlv.title(count)
+        ReDim Preserve NowDataFlv.urlUrl(count)
+        ReDim Preserve NowDataFlv.urlUrl2(count)
+        ReDim Preserve NowDataFlv.urlDete(count)
+        ReDim Preserve NowDataFlv.urlType(count)
 
-        NowDataFlv.title(rccc) = myname
-        NowDataFlv.urlUrl(rccc) = flvUrl
-        NowDataFlv.urlUrl2(rccc) = myUrl
-        NowDataFlv.urlDete(rccc) = ""
-        NowDataFlv.urlType(rccc) = "FLV"
+        NowDataFlv.title(count) = myname
+        NowDataFlv.urlUrl(count) = flvUrl
+        NowDataFlv.urlUrl2(count) = myUrl
+        NowDataFlv.urlDete(count) = ""
+        NowDataFlv.urlType(count) = "FLV"
         mainWin.ListBox1.Items.Add(myname)
         Application.DoEvents()
         saveFlv = NowDataFlv
@@ -1087,36 +1087,35 @@ Module youtubeModule
         NowDataFlv.url = myurl
         ' Starting at -1 makes the first match write index 0, so the list holds only this page's
         ' matches. With no match the arrays stay Nothing.
-        Dim rccc As Integer = -1
+        Dim lastIndex As Integer = -1
 
         mydoc = Catchplug.getHtmlDoc(myurl)
 
-        Dim rcc As Integer
+        Dim i As Integer
         Dim catchUrl As String
         Dim catchname As String
-        For rcc = 0 To mydoc.Links.Count - 1
+        For i = 0 To mydoc.Links.Count - 1
             ' Links without inner text are skipped. The HREF is unescaped before matching.
-            If mydoc.Links(rcc).InnerText IsNot Nothing Then
-                catchUrl = System.Uri.UnescapeDataString(mydoc.Links(rcc).GetAttribute("HREF").ToString)
+            If mydoc.Links(i).InnerText IsNot Nothing Then
+                catchUrl = System.Uri.UnescapeDataString(mydoc.Links(i).GetAttribute("HREF").ToString)
                 If catchUrl.IndexOf("watch?v") > -1 Then
-                    catchname = mydoc.Links(rcc).InnerText.ToString
+                    catchname = mydoc.Links(i).InnerText.ToString
                     Console.WriteLine(catchname)
-                    Dim catchUrl2 As String = catchUrl
-                    Console.WriteLine(catchUrl2)
-                    rccc = rccc + 1
-                    ReDim Preserve NowDataFlv.title(rccc)
-                    ReDim Preserve NowDataFlv.urlUrl(rccc)
-                    ReDim Preserve NowDataFlv.urlUrl2(rccc)
-                    ReDim Preserve NowDataFlv.urlDete(rccc)
-                    ReDim Preserve NowDataFlv.urlType(rccc)
-                    NowDataFlv.title(rccc) = catchname
-                    NowDataFlv.urlUrl(rccc) = catchUrl2
+                    Console.WriteLine(catchUrl)
+                    lastIndex = lastIndex + 1
+                    ReDim Preserve NowDataFlv.title(lastIndex)
+                    ReDim Preserve NowDataFlv.urlUrl(lastIndex)
+                    ReDim Preserve NowDataFlv.urlUrl2(lastIndex)
+                    ReDim Preserve NowDataFlv.urlDete(lastIndex)
+                    ReDim Preserve NowDataFlv.urlType(lastIndex)
+                    NowDataFlv.title(lastIndex) = catchname
+                    NowDataFlv.urlUrl(lastIndex) = catchUrl
 
-                    NowDataFlv.urlUrl2(rccc) = catchUrl2
+                    NowDataFlv.urlUrl2(lastIndex) = catchUrl
 
-                    NowDataFlv.urlDete(rccc) = ""
+                    NowDataFlv.urlDete(lastIndex) = ""
 
-                    NowDataFlv.urlType(rccc) = "FLV"
+                    NowDataFlv.urlType(lastIndex) = "FLV"
                 ElseIf catchUrl.IndexOf("videoplay?docid") > -1 Then
 
                 End If
@@ -1139,8 +1138,8 @@ Module youtubeModule
             NowDataFlv = rimokon.relist(NowDataFlv)
             Dim nowcount As Integer
             For nowcount = 0 To NowDataFlv.title.Length - 1
-                catchName = NowDataFlv.title(nowcount)
-                mainWin.ListBox1.Items.Add(catchName)
+                catchname = NowDataFlv.title(nowcount)
+                mainWin.ListBox1.Items.Add(catchname)
 
             Next
         End If
@@ -1165,29 +1164,28 @@ Module youtubeModule
         req.Credentials = CredentialCache.DefaultCredentials
         ' The 5000 ms timeout covers the request itself. On any failure the function returns "".
         req.Timeout = 5000
-        Dim wpkey As HttpWebResponse = Nothing
+        Dim webRes As HttpWebResponse = Nothing
         Try
 
-            wpkey = DirectCast(req.GetResponse, HttpWebResponse)
+            webRes = DirectCast(req.GetResponse, HttpWebResponse)
 
-            Console.WriteLine(wpkey.StatusDescription & "1回目")
+            Console.WriteLine(webRes.StatusDescription & "1回目")
 
-            Dim stre As Stream = wpkey.GetResponseStream
+            Dim resStream As Stream = webRes.GetResponseStream
             ' Encoding.Default on .NET Framework is the system ANSI code page, so pages in other
             ' encodings will not decode correctly here.
-            Dim fovey As StreamReader = New StreamReader(stre, System.Text.Encoding.Default)
-            Dim sdf As String = CType(fovey.ReadToEnd(), String)
-            load_text_defult = sdf
-            fovey.Close()
-            stre.Close()
-            wpkey.Close()
+            Dim sr As StreamReader = New StreamReader(resStream, System.Text.Encoding.Default)
+            load_text_defult = sr.ReadToEnd()
+            sr.Close()
+            resStream.Close()
+            webRes.Close()
 
         Catch ex As Exception
             Console.WriteLine("ツナガラナイ")
             Return ""
 
         Finally
-            If wpkey IsNot Nothing Then wpkey.Close()
+            If webRes IsNot Nothing Then webRes.Close()
         End Try
 
     End Function
