@@ -16,7 +16,7 @@ Module Linkseach
         If myurl.IndexOf("http://www.youtube.com/watch?v") > -1 Then
 
             Dim sebun, mypage, flvurl As String
-            Dim mytitle
+            Dim mytitle As String
 
             Dim sc As New CatchPlugin.SheradCmd
             mypage = sc.load_text(myurl, "UTF-8")
@@ -63,13 +63,13 @@ Module Linkseach
         '*****************************AmebaFLV *********************************************
         If myurl.IndexOf("http://vision.ameba.jp/watch.do?") = 0 Then
 
-            Dim docid, mtata, flvurl As String
+            Dim docid, mypage, flvurl As String
             Dim sc As New CatchPlugin.SheradCmd
 
             docid = sc.SepSering_end(myurl, "http://vision.ameba.jp/watch.do?movie=")
             docid = "http://vision.ameba.jp/api/get/detailMovie.do?movie=" & docid
-            mtata = sc.load_text(docid, "UTF-8")
-            flvurl = sc.SepSering(mtata, "<imageUrlLarge>http://visionimg.ameba.jp/jpg/", "_4.jpg</imageUrlLarge>")
+            mypage = sc.load_text(docid, "UTF-8")
+            flvurl = sc.SepSering(mypage, "<imageUrlLarge>http://visionimg.ameba.jp/jpg/", "_4.jpg</imageUrlLarge>")
             If flvurl <> "" Then
                 flvurl = "http://visionmovie.ameba.jp/flv/" & flvurl & ".flv"
                 Console.WriteLine(flvurl)
@@ -87,34 +87,34 @@ Module Linkseach
         If myurl.IndexOf("http://www.ifilm.com/video/") = 0 _
         Or myurl.IndexOf("http://www.ifilm.com/ifilmdetail/") = 0 Then
 
-            Dim docid, mtata, url6, url8, iftourFLV As String
+            Dim docid, mypage, url6, url8, flvurl As String
             Dim sc As New CatchPlugin.SheradCmd
 
             docid = ""
-            mtata = sc.load_text(myurl, "UTF-8")
+            mypage = sc.load_text(myurl, "UTF-8")
 
             ' With an indirectUrl, the body of that second page is itself returned as the video
             ' address.
-            If mtata.IndexOf("*indirectUrl*") > -1 Then
+            If mypage.IndexOf("*indirectUrl*") > -1 Then
 
-                url8 = sc.SepSering(mtata, "*indirectUrl* : *", "*,")
+                url8 = sc.SepSering(mypage, "*indirectUrl* : *", "*,")
                 ' "$" in the extracted value becomes "&" before the address is loaded.
                 url8 = url8.Replace("$", "&")
-                iftourFLV = sc.load_text(url8, "UTF-8")
-                Console.WriteLine(iftourFLV)
-                If iftourFLV <> "" Then
-                    Return iftourFLV
+                flvurl = sc.load_text(url8, "UTF-8")
+                Console.WriteLine(flvurl)
+                If flvurl <> "" Then
+                    Return flvurl
                 Else
                     Return ""
                 End If
             Else
-                url6 = sc.SepSering(mtata, "*url* : *http://", "*,")
+                url6 = sc.SepSering(mypage, "*url* : *http://", "*,")
                 ' Only the "$h=" separator is restored here; other "$" stay as they are.
                 url6 = url6.Replace("$h=", "&h=")
                 If url6 <> "" Then
-                    iftourFLV = "http://" & url6
-                    Console.WriteLine(iftourFLV)
-                    Return iftourFLV
+                    flvurl = "http://" & url6
+                    Console.WriteLine(flvurl)
+                    Return flvurl
                 Else
                     Return ""
                 End If
@@ -145,16 +145,16 @@ Module Linkseach
 
         If myurl.IndexOf("http://www.watchme.tv/v/?mid=") = 0 Then
 
-            Dim docid, mtata, url8, iftourFLV As String
+            Dim docid, mypage, url8, flvurl As String
             Dim sc As New CatchPlugin.SheradCmd
 
             docid = ""
-            mtata = sc.load_text(myurl, "UTF-8")
-            url8 = sc.SepSering(mtata, "bbsXml =""", "/bbs.xml?")
+            mypage = sc.load_text(myurl, "UTF-8")
+            url8 = sc.SepSering(mypage, "bbsXml =""", "/bbs.xml?")
             If url8 <> "" Then
-                iftourFLV = "http://www.watchme.tv/" & url8 & "/movie.flv"
-                Console.WriteLine(iftourFLV)
-                Return iftourFLV
+                flvurl = "http://www.watchme.tv/" & url8 & "/movie.flv"
+                Console.WriteLine(flvurl)
+                Return flvurl
             Else
                 Return ""
             End If
@@ -163,12 +163,12 @@ Module Linkseach
         '*****************************peevee.tv *********************************************
         If myurl.IndexOf("http://peevee.tv/viewvideo.jspx?Movie=") = 0 Then
 
-            Dim iftourFLV As String
+            Dim flvurl As String
             Dim sc As New CatchPlugin.SheradCmd
 
-            iftourFLV = myurl.Replace("http://peevee.tv/viewvideo.jspx?Movie=", "http://peevee.tv/userdir/")
-            reLoad_Flv = iftourFLV
-            Console.WriteLine(iftourFLV)
+            flvurl = myurl.Replace("http://peevee.tv/viewvideo.jspx?Movie=", "http://peevee.tv/userdir/")
+            reLoad_Flv = flvurl
+            Console.WriteLine(flvurl)
             Exit Function
 
         End If
@@ -176,15 +176,15 @@ Module Linkseach
         '*****************************photozou.jp *********************************************
         If myurl.IndexOf("http://photozou.jp/photo/show/") = 0 Then
 
-            Dim docid, mtata, iftourFLV As String
+            Dim docid, mypage, flvurl As String
             Dim sc As New CatchPlugin.SheradCmd
 
             docid = ""
-            mtata = sc.load_text(myurl, "UTF-8")
-            iftourFLV = sc.SepSering(mtata, "so.addVariable('url', '", "');")
+            mypage = sc.load_text(myurl, "UTF-8")
+            flvurl = sc.SepSering(mypage, "so.addVariable('url', '", "');")
 
-            If iftourFLV <> "" Then
-                reLoad_Flv = iftourFLV
+            If flvurl <> "" Then
+                reLoad_Flv = flvurl
                 Console.WriteLine(reLoad_Flv)
                 Exit Function
             Else
@@ -195,25 +195,25 @@ Module Linkseach
         '*****************************dailymotion.com *********************************************
         If myurl.IndexOf("http://www.dailymotion.com/") = 0 Then
 
-            Dim docid, mtata, iftourFLV As String
+            Dim docid, mypage, flvurl As String
             Dim sc As New CatchPlugin.SheradCmd
 
             docid = ""
-            mtata = sc.load_text(myurl, "UTF-8")
+            mypage = sc.load_text(myurl, "UTF-8")
             ' Three variable patterns are tried in turn: url8, then url on so1, then url on any
             ' object. Only the listed percent escapes are decoded; any others stay encoded.
-            iftourFLV = sc.SepSering(mtata, "so1.addVariable(""url8"", """, """);").Replace("%3F", "?").Replace("%3D", "=").Replace("%26", "&").Replace("%3A", ":").Replace("%2F", "/").Replace("%3A", ":")
-            If iftourFLV = "" Then
-                iftourFLV = sc.SepSering(mtata, "so1.addVariable(""url"", """, """);").Replace("%3F", "?").Replace("%3D", "=").Replace("%26", "&").Replace("%3A", ":").Replace("%2F", "/").Replace("%3A", ":")
+            flvurl = sc.SepSering(mypage, "so1.addVariable(""url8"", """, """);").Replace("%3F", "?").Replace("%3D", "=").Replace("%26", "&").Replace("%3A", ":").Replace("%2F", "/").Replace("%3A", ":")
+            If flvurl = "" Then
+                flvurl = sc.SepSering(mypage, "so1.addVariable(""url"", """, """);").Replace("%3F", "?").Replace("%3D", "=").Replace("%26", "&").Replace("%3A", ":").Replace("%2F", "/").Replace("%3A", ":")
             End If
-            If iftourFLV = "" Then
-                iftourFLV = sc.SepSering(mtata, "addVariable(""url"", """, """);").Replace("%3F", "?").Replace("%3D", "=").Replace("%26", "&").Replace("%3A", ":").Replace("%2F", "/").Replace("%3A", ":")
+            If flvurl = "" Then
+                flvurl = sc.SepSering(mypage, "addVariable(""url"", """, """);").Replace("%3F", "?").Replace("%3D", "=").Replace("%26", "&").Replace("%3A", ":").Replace("%2F", "/").Replace("%3A", ":")
             End If
 
-            Console.WriteLine(iftourFLV)
+            Console.WriteLine(flvurl)
 
-            If iftourFLV <> "" Then
-                reLoad_Flv = iftourFLV
+            If flvurl <> "" Then
+                reLoad_Flv = flvurl
                 Console.WriteLine(reLoad_Flv)
                 Exit Function
             Else
@@ -225,15 +225,15 @@ Module Linkseach
         'http://grouper.com/video/MediaDetails.aspx?id=15221
         If myurl.IndexOf("http://grouper.com/video/MediaDetails.aspx?id=") = 0 Then
 
-            Dim docid, mtata, iftourFLV As String
+            Dim docid, mypage, flvurl As String
             Dim sc As New CatchPlugin.SheradCmd
 
             docid = ""
-            mtata = sc.load_text(myurl, "UTF-8")
+            mypage = sc.load_text(myurl, "UTF-8")
             ' The value runs from flvURL= to the next "&", so it is returned without decoding.
-            iftourFLV = sc.SepSering(mtata, "flvURL=", "&")
-            If iftourFLV <> "" Then
-                reLoad_Flv = iftourFLV
+            flvurl = sc.SepSering(mypage, "flvURL=", "&")
+            If flvurl <> "" Then
+                reLoad_Flv = flvurl
                 Console.WriteLine(reLoad_Flv)
                 Exit Function
             Else
@@ -248,18 +248,18 @@ Module Linkseach
 
         If myurl.IndexOf("http://eyevio.jp/") = 0 Then
 
-            Dim mtata, docid, iftourFLV, urlString As String
+            Dim mypage, docid, flvurl, urlString As String
             Dim sc As New CatchPlugin.SheradCmd
-            iftourFLV = ""
+            flvurl = ""
             urlString = ""
             docid = ""
             ' Only /movie/ links are resolved; other eyevio links return "".
             If myurl.IndexOf("/movie/") > -1 Then
 
                 docid = sc.SepSering_end(myurl, "/movie/")
-                mtata = sc.load_text("http://eyevio.jp/api/flash/flvurl.do?movieId=" & docid, "UTF-8")
+                mypage = sc.load_text("http://eyevio.jp/api/flash/flvurl.do?movieId=" & docid, "UTF-8")
                 ' Everything after "value=" in the API reply is returned, even if it is empty.
-                urlString = sc.SepSering_end(mtata, "value=")
+                urlString = sc.SepSering_end(mypage, "value=")
                 Console.WriteLine(urlString)
                 Return urlString
             Else
@@ -297,7 +297,7 @@ Module Linkseach
 
         If myurl.IndexOf("http://www.veoh.com/videos/") = 0 Or myurl.IndexOf("http://www.veoh.com/videoDetails.html?v=") = 0 Then
 
-            Dim docid, mtata, url8 As String
+            Dim docid, mypage, url8 As String
             Dim sc As New CatchPlugin.SheradCmd
             url8 = ""
             docid = ""
@@ -311,10 +311,10 @@ Module Linkseach
             End If
             Console.WriteLine(docid)
             If docid <> "" Then
-                mtata = sc.load_text("http://www.veoh.com/rest/video/" & docid & "/details", "UTF-8")
+                mypage = sc.load_text("http://www.veoh.com/rest/video/" & docid & "/details", "UTF-8")
                 ' The value runs to the next carriage return; quotes are removed because the
                 ' closing quote comes before it.
-                docid = sc.SepSering(mtata, "fullPreviewHashPath=""", vbCr)
+                docid = sc.SepSering(mypage, "fullPreviewHashPath=""", vbCr)
                 docid = docid.Replace("""", "")
                 Console.WriteLine(docid)
                 If docid <> "" Then
@@ -338,7 +338,7 @@ Module Linkseach
     ''' </summary>
     Public Function YoutubeKeyGetcmd(ByVal serchUrl As String) As nameAndUrl
         Dim mypage As String
-        Dim mytitle
+        Dim mytitle As String
 
         Dim mynua As New nameAndUrl
         Dim sc As CatchPlugin.SheradCmd

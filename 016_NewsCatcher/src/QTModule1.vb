@@ -57,7 +57,7 @@ Module QTModule1
         Dim H31 As String = "'><param name='mode' value='null'><param name='bannerEnabled' value='false'><param name='statusCallback' value='myStatusCallback'><param name='timeCallback' value='myTimeCallback'><param name='custommode' value='Stage6'><param name='minVersion' value='1.0.0' /></OBJECT>"
 
         Dim H32 As String = "'></OBJECT>"
-        Dim html4 As Object = html7 & System.Net.WebUtility.HtmlEncode(url) & H31
+        Dim html4 As String = html7 & System.Net.WebUtility.HtmlEncode(url) & H31
         Dim html5 As String = "</body></Html>"
         Return (html1 & varible) & html2 & html4 & html5
     End Function
@@ -101,7 +101,7 @@ Module QTModule1
         Dim attrUrl As String = System.Net.WebUtility.HtmlEncode(url)
         ' The OBJECT and the EMBED nested inside it get the same encoded source; the EMBED closes
         ' before the OBJECT.
-        Dim html4 As Object = html6 & attrUrl & html7 & volume & html8 & html21 & attrUrl & html3
+        Dim html4 As String = html6 & attrUrl & html7 & volume & html8 & html21 & attrUrl & html3
         Dim html5 As String = "</body></Html>"
         Console.WriteLine((html1 & varible) & html2 & html4 & html5)
         Return (html1 & varible) & html2 & html4 & html5
