@@ -3,7 +3,7 @@ Imports CatchPlugin
 Imports NewsCatcher
 
 ''' <summary>
-''' Jobs N1 to N8 through the running program: My.MyApplication runs as the program's Main runs it,
+''' The running program: My.MyApplication runs as the program's Main runs it,
 ''' in the test folder with the VB plugins in its plugins folder, and each test works the remote and
 ''' the TV window once the remote is shown, then closes the remote.
 ''' </summary>
@@ -105,7 +105,7 @@ Public Class ProgramTests
     End Function
 
     <Fact>
-    Public Sub N1_FirstStartWritesTheIniAndBindsTheSlotsToPluginsByName()
+    Public Sub FirstStartWritesTheIniAndBindsTheSlotsToPluginsByName()
         Dim saved As String = Run(Nothing, Sub()
                                                Assert.Equal(3, plugincount)
                                                Assert.Equal("NNNニュース", nchs(select_Ch(3)).plugin.Name)
@@ -125,7 +125,7 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
-    Public Sub N1_UpgradeBelow080AddsTheDefaultFeedOnceAndRenamesNchTxt()
+    Public Sub UpgradeBelow080AddsTheDefaultFeedOnceAndRenamesNchTxt()
         Const feed As String = "http://www.rss-provider.example/rss/index.xml"
         Dim exeNch As String = Path.Combine(Path.GetDirectoryName(GetType(rimokon).Assembly.Location), "plugins", "nch")
         File.WriteAllText(Path.Combine(exeNch, "old.txt"), "http://www.example.test/old.html")
@@ -147,7 +147,7 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
-    Public Sub N2_CloseWritesWhatTheNextStartReadsBack()
+    Public Sub CloseWritesWhatTheNextStartReadsBack()
         Dim first As String = Run(Setup.Replace("windowLevel=False", "windowLevel=True"),
                                   Sub()
                                       Assert.True(Remote.TopMost)
@@ -166,7 +166,7 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
-    Public Sub N3_ChannelButtonListsThePluginsData()
+    Public Sub ChannelButtonListsThePluginsData()
         Run(Setup, Sub()
                        Click(0)
                        Assert.Equal({"円高が進む", "ドル安"}, Listed())
@@ -181,7 +181,7 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
-    Public Sub N4_NchChannelListsThePagesVideoLinksOnceTrimmedAndPlaysTheFirst()
+    Public Sub NchChannelListsThePagesVideoLinksOnceTrimmedAndPlaysTheFirst()
         Run(Setup, Sub()
                        Click(1)
                        Assert.Equal({"猫の動画", "犬の動画"}, Listed())
@@ -193,7 +193,7 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
-    Public Sub N5_ChoosingAnEntryPlaysItByItsType()
+    Public Sub ChoosingAnEntryPlaysItByItsType()
         Run(Setup, Sub()
                        Remote.my_bt.PerformClick()
                        TV.ListBox1.SelectedIndex = 0
@@ -214,7 +214,7 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
-    Public Sub N6_PlayerControlsOnTheRemote()
+    Public Sub PlayerControlsOnTheRemote()
         Run(Setup, Sub()
                        Remote.play_bt.PerformClick()
                        Assert.Equal("javascript:cmdFLVCont('play');", Played())
@@ -226,7 +226,7 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
-    Public Sub N7_MyChannelListsSavedLinksAndKeepsAddedOnes()
+    Public Sub MyChannelListsSavedLinksAndKeepsAddedOnes()
         Dim saved As String = Run(Setup, Sub()
                                              Remote.my_bt.PerformClick()
                                              Assert.Equal({"猫の動画", "手元", "QT動画", "DivX動画", "ラジオ"}, Listed())
@@ -242,7 +242,7 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
-    Public Sub N7_LinkChecksFindMediaInAddressesAndPages()
+    Public Sub LinkChecksFindMediaInAddressesAndPages()
         Run(Setup, Sub()
                        Remote.my_bt.PerformClick()
                        Dim added As Func(Of String) = Function() saveFlv.title.Last() & "|" & saveFlv.urlUrl.Last() & "|" & saveFlv.urlType.Last()
@@ -267,7 +267,7 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
-    Public Sub N5_ReLoadFlvRewritesSiteAddressesToVideoAddresses()
+    Public Sub ReLoadFlvRewritesSiteAddressesToVideoAddresses()
         Run(Setup, Sub()
                        Assert.Equal("http://www.ebitv.jp/output_flv.php?video_id=2D02&BINARY=1", Linkseach.reLoad_Flv("http://www.ebitv.jp/video.php?id=2D02"))
                        Assert.Equal("http://peevee.tv/userdir/77", Linkseach.reLoad_Flv("http://peevee.tv/viewvideo.jspx?Movie=77"))
@@ -280,7 +280,7 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
-    Public Sub N8_TvWindowShowsTheFeedsItemsInTurnSkippingBrokenFeeds()
+    Public Sub TvWindowShowsTheFeedsItemsInTurnSkippingBrokenFeeds()
         Run(Setup, Sub()
                        RSS_list = {"http://www.example.test/missing.xml", "http://www.rss-provider.example/rss/index.xml"}
                        RSS_listcount = -1

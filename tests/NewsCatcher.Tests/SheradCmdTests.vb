@@ -1,7 +1,7 @@
 Imports CatchPlugin
 
 ''' <summary>
-''' Jobs C1 to C3: SheradCmd's page and text helpers, through the site and browser-engine stand-ins.
+''' SheradCmd's page and text helpers, through the site and browser-engine stand-ins.
 ''' </summary>
 Public Class SheradCmdTests
     Private ReadOnly cmd As New SheradCmd
@@ -11,14 +11,14 @@ Public Class SheradCmdTests
     End Sub
 
     <Fact>
-    Public Sub C1_LoadTextReadsThePageInTheGivenEncodingOrGivesEmpty()
+    Public Sub LoadTextReadsThePageInTheGivenEncodingOrGivesEmpty()
         Assert.Equal("<title>日本語のページ</title>" & vbLf, cmd.load_text("http://www.example.test/euc.html", "euc-jp"))
         Assert.Equal("", cmd.load_text("http://www.example.test/missing.html", "UTF-8"))
         Assert.Equal("", cmd.load_text("http://www.example.test/euc.html", "no-such-encoding"))
     End Sub
 
     <Fact>
-    Public Sub C2_GetHtmlDocGivesLinksTextAndParents()
+    Public Sub GetHtmlDocGivesLinksTextAndParents()
         Dim doc As HtmlDocument = cmd.getHtmlDoc("http://www.example.test/page.html")
         Assert.Equal(2, doc.Links.Count)
         Assert.Equal("http://www.example.test/a/one.html", doc.Links(0).GetAttribute("HREF"))
@@ -31,7 +31,7 @@ Public Class SheradCmdTests
     End Sub
 
     <Fact>
-    Public Sub C3_SepSeringGivesTheTextBetweenOrAfterTheMarkers()
+    Public Sub SepSeringGivesTheTextBetweenOrAfterTheMarkers()
         Assert.Equal("b", cmd.SepSering("a[b]c", "[", "]"))
         Assert.Equal("b", cmd.SepSering("a[x]b]c", "[x]", "]"))
         Assert.Equal("", cmd.SepSering("a[b", "[", "]"))

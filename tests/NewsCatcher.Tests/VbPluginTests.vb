@@ -1,7 +1,7 @@
 Imports CatchPlugin
 
 ''' <summary>
-''' The VB plugins' GetData on tiny copies of their stations' pages (jobs P002, P005, P008).
+''' The VB plugins' GetData on tiny copies of their stations' pages.
 ''' </summary>
 Public Class VbPluginTests
     Public Sub New()
@@ -17,7 +17,7 @@ Public Class VbPluginTests
     End Sub
 
     <Fact>
-    Public Sub P002_SoNetReadsTheMovieLines()
+    Public Sub SoNetReadsTheMovieLines()
         Assert.Equal("so-net(スポーツ)", New FenteNor.CountChars().Name)
         Check(New FenteNor.CountChars(), "so-net(スポーツ)", "http://www.so-net.ne.jp/streaming/",
               "サッカー速報|http://www.so-net.ne.jp/streaming/sports/1.asx|http://www.so-net.ne.jp/streaming/sports/1.asx|asx",
@@ -25,7 +25,7 @@ Public Class VbPluginTests
     End Sub
 
     <Fact>
-    Public Sub P005_RssMediaReadsIndexmediaBesideTheParentFolder()
+    Public Sub RssMediaReadsIndexmediaBesideTheParentFolder()
         Dim root As String = Path.Combine(Path.GetTempPath(), "p005")
         Dim temp As String = Path.Combine(root, "通勤テキストコレクター", "RSSmediaTemp")
         Directory.CreateDirectory(temp)
@@ -53,7 +53,7 @@ Public Class VbPluginTests
     End Sub
 
     <Fact>
-    Public Sub P008_NnnTakesPlayerIconLinksWithTitles()
+    Public Sub NnnTakesPlayerIconLinksWithTitles()
         Assert.Equal("NNNニュース", New NNNreturn.CountChars().Name)
         Check(New NNNreturn.CountChars(), "NNNニュース", "http://www.ntv.co.jp/news/",
               "円高が進む|http://www.ntv.co.jp/news/asx/n1_300k.asx|http://www.ntv.co.jp/news/asx/n1_300k.asx|asx",
