@@ -773,7 +773,7 @@ Module youtubeModule
     ''' Tries, in order: the URL itself, a channel page expanded to its movie ids, every link on the
     ''' loaded page, and finally an .asx reference inside an object tag.
     ''' </summary>
-    Private Sub listAddCmd(ByVal myUrl)
+    Private Sub listAddCmd(ByVal myUrl As String)
         Console.WriteLine("リンク" & myUrl)
         Dim Catchplug As CatchPlugin.SheradCmd = New CatchPlugin.SheradCmd()
         Dim titleStr As String = ""
